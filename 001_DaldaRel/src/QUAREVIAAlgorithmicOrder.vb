@@ -50,7 +50,7 @@ Public MustInherit Class QUAREVIAAlgorithmicOrder
         If IsSyntheticStrategyExpression(Me.Parameters.InstrumentName) Then
             ' Bitmask test: the flag is supported only when the AND gives back the flag itself.
             ' The flag comes from the UsesFlags property.
-            If eAlgorithmicOrderUsesFlags.SyntheticStrategySupport = (m_UsesFlags And eAlgorithmicOrderUsesFlags.SyntheticStrategySupport) Then
+            If eAlgorithmicOrderUsesFlags.aoufStrategyDefinition = (m_UsesFlags And eAlgorithmicOrderUsesFlags.aoufStrategyDefinition) Then
                 ' We handle request for strategy definitions.
                 m_CEL.DefineStrategy(Me.Parameters.InstrumentName)
             Else
@@ -267,6 +267,18 @@ Public MustInherit Class QUAREVIAAlgorithmicOrder
         End Try
         Return Nothing
     End Function
+    ''' <summary>
+    ''' Use this method to cancel an order of the algo order. The order is marked first, so the
+    ''' working orders can tell this cancel from one made elsewhere. Nothing does nothing.
+    ''' </summary>
+    ''' <param name="quarevia_order"></param>
+    ''' <remarks></remarks>
+    Public Sub CancelOrder(quarevia_order As QUAREVIA.QUAREVIAOrder)
+        If quarevia_order IsNot Nothing Then
+            quarevia_order.Item(ORDER_CANCELED_FROM_AO_KEY) = True
+            quarevia_order.Cancel()
+        End If
+    End Sub
     ''' <summary>
     ''' Use this method to get Synthetic Strategy object.
     ''' </summary>

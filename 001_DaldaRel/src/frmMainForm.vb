@@ -215,7 +215,7 @@ Partial Public Class frmMainForm
                 ProcessMessage(algoOrderMessage.Message, algoOrderMessage.LogLevel, algoOrderMessage.AccessibilityLevel)
             End If
 
-            If (changeType = eAlgorithmicOrderChangeType.aoctNew) Then
+            If (changeType = eAlgorithmicOrderChangeType.aoctTryToAdd) Then
                 ' Each new order gets a fresh instance of the algorithmic order type passed to the
                 ' constructor.
                 m_WorkingOrders.AddNewOrder(CreateInstance(Of QUAREVIAAlgorithmicOrder)(m_AlgorithmicOrderType))

@@ -142,7 +142,7 @@ Public Class dlgProfileManager
             Return
         Catch ex As Exception
             ' Errors are only logged. The close is not cancelled.
-            frmMain.ProcessMessage(ex.Message, eLogLevel.Error, eMessageAccessibilityLevel.All, 100)
+            frmMain.ProcessMessage(ex.Message, eLogLevel.llError, eMessageAccessibilityLevel.malAll, 100)
         End Try
     End Sub
 
@@ -159,7 +159,7 @@ Public Class dlgProfileManager
             cbUseFixedPrice.Enabled = (2 > cmbIcebergMode.SelectedIndex)
             cbRespectPriceChanges.Enabled = (2 > cmbIcebergMode.SelectedIndex)
         Catch ex As Exception
-            frmMain.ProcessMessage(ex.Message, eLogLevel.Error, eMessageAccessibilityLevel.All, 100)
+            frmMain.ProcessMessage(ex.Message, eLogLevel.llError, eMessageAccessibilityLevel.malAll, 100)
         End Try
     End Sub
 
@@ -170,7 +170,7 @@ Public Class dlgProfileManager
             nudIcebergSize.Maximum = _
                 modAlgorithmicOrderHelper.TypedIIf(Of Decimal)(cbPercent_Size.Checked, 100, 99999)
         Catch ex As Exception
-            frmMain.ProcessMessage(ex.Message, eLogLevel.Error, eMessageAccessibilityLevel.All, 100)
+            frmMain.ProcessMessage(ex.Message, eLogLevel.llError, eMessageAccessibilityLevel.malAll, 100)
         End Try
     End Sub
 
@@ -179,7 +179,7 @@ Public Class dlgProfileManager
             nudIcebergMinSize.Maximum = _
                 modAlgorithmicOrderHelper.TypedIIf(Of Decimal)(cbPercent_MinSize.Checked, 100, 99999)
         Catch ex As Exception
-            frmMain.ProcessMessage(ex.Message, eLogLevel.Error, eMessageAccessibilityLevel.All, 100)
+            frmMain.ProcessMessage(ex.Message, eLogLevel.llError, eMessageAccessibilityLevel.malAll, 100)
         End Try
     End Sub
 
@@ -189,7 +189,7 @@ Public Class dlgProfileManager
             ' new minimum, so min 7 with max 5 gives max 7.
             nudIcebergMaxSize.Minimum = nudIcebergMinSize.Value
         Catch ex As Exception
-            frmMain.ProcessMessage(ex.Message, eLogLevel.Error, eMessageAccessibilityLevel.All, 100)
+            frmMain.ProcessMessage(ex.Message, eLogLevel.llError, eMessageAccessibilityLevel.malAll, 100)
         End Try
     End Sub
 
@@ -198,7 +198,7 @@ Public Class dlgProfileManager
             nudIcebergMaxSize.Maximum = _
                 modAlgorithmicOrderHelper.TypedIIf(Of Decimal)(cbPercent_MaxSize.Checked, 100, 99999)
         Catch ex As Exception
-            frmMain.ProcessMessage(ex.Message, eLogLevel.Error, eMessageAccessibilityLevel.All, 100)
+            frmMain.ProcessMessage(ex.Message, eLogLevel.llError, eMessageAccessibilityLevel.malAll, 100)
         End Try
     End Sub
 
@@ -206,7 +206,7 @@ Public Class dlgProfileManager
         Try
             ' Without properties there is nothing to show, so the dialog closes at once.
             If (m_CustomProperties Is Nothing) Then
-                frmMain.ProcessMessage("There are no properties.", eLogLevel.Error, eMessageAccessibilityLevel.All, 100)
+                frmMain.ProcessMessage("There are no properties.", eLogLevel.llError, eMessageAccessibilityLevel.malAll, 100)
                 Me.Close()
                 Exit Sub
             End If
@@ -240,7 +240,7 @@ Public Class dlgProfileManager
                 ' The value is set while the contracts range still applies. Checking the percent
                 ' box afterwards clamps anything above 100.
                 nudIcebergSize.Value = CDec(curContractsCount.Value)
-                cbPercent_Size.Checked = (eAlgorithmicOrderContractsCountType.Percentages = curContractsCount.Type)
+                cbPercent_Size.Checked = (eAlgorithmicOrderContractsCountType.aocctPercent = curContractsCount.Type)
             End If
             If pnlRandomIceberg.Enabled Then
                 curAoPropery = m_CustomProperties.AlgoOrderProperty(2)
@@ -249,12 +249,12 @@ Public Class dlgProfileManager
                 ' max below the stored min then throws, and the remaining fields keep their
                 ' designer defaults.
                 nudIcebergMinSize.Value = CDec(curContractsCount.Value)
-                cbPercent_MinSize.Checked = (eAlgorithmicOrderContractsCountType.Percentages = curContractsCount.Type)
+                cbPercent_MinSize.Checked = (eAlgorithmicOrderContractsCountType.aocctPercent = curContractsCount.Type)
 
                 curAoPropery = m_CustomProperties.AlgoOrderProperty(3)
                 curContractsCount = New modAlgorithmicOrderHelper.AlgorithmicOrderContractsCount(curAoPropery.DefValue)
                 nudIcebergMaxSize.Value = CDec(curContractsCount.Value)
-                cbPercent_MaxSize.Checked = (eAlgorithmicOrderContractsCountType.Percentages = curContractsCount.Type)
+                cbPercent_MaxSize.Checked = (eAlgorithmicOrderContractsCountType.aocctPercent = curContractsCount.Type)
             End If
 
             If pnlSmartRandomIceberg.Enabled Then
@@ -280,7 +280,7 @@ Public Class dlgProfileManager
                 cbRespectPriceChanges.Checked = CBool(curAoPropery.DefValue)
             End If
         Catch ex As Exception
-            frmMain.ProcessMessage(ex.Message, eLogLevel.Error, eMessageAccessibilityLevel.All, 100)
+            frmMain.ProcessMessage(ex.Message, eLogLevel.llError, eMessageAccessibilityLevel.malAll, 100)
         End Try
     End Sub
 
