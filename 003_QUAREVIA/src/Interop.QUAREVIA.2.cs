@@ -108,6 +108,27 @@ namespace QUAREVIA
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(45)]
         public virtual extern void Reserved45();
+        
+        [DispId(46)]
+        public virtual extern string UEName { [MethodImpl(MethodImplOptions.InternalCall)] [return: MarshalAs(UnmanagedType.BStr)] get; }
+        
+        [DispId(47)]
+        public virtual extern string GUID { [MethodImpl(MethodImplOptions.InternalCall)] [return: MarshalAs(UnmanagedType.BStr)] get; }
+        
+        [DispId(48)]
+        public virtual extern int Quantity { [MethodImpl(MethodImplOptions.InternalCall)] get; }
+        
+        [DispId(49)]
+        public virtual extern eOrderStatus GWStatus { [MethodImpl(MethodImplOptions.InternalCall)] get; }
+        
+        [DispId(50)]
+        public virtual extern eOrderEvent LastEvent { [MethodImpl(MethodImplOptions.InternalCall)] get; }
+        
+        [DispId(51)]
+        public virtual extern QUAREVIAOrderProperties Properties { [MethodImpl(MethodImplOptions.InternalCall)] [return: MarshalAs(UnmanagedType.Interface)] get; }
+        
+        [DispId(0)]
+        public virtual extern object this[[In, MarshalAs(UnmanagedType.BStr)] string item_key] { [MethodImpl(MethodImplOptions.InternalCall)] [return: MarshalAs(UnmanagedType.Struct)] get; [MethodImpl(MethodImplOptions.InternalCall)] [param: MarshalAs(UnmanagedType.Struct)] set; }
     }
     
     /// <summary>
@@ -140,6 +161,9 @@ namespace QUAREVIA
         [DispId(-4)]
         [return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalType="System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, CustomMarshalers, Version=4.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a")]
         public virtual extern IEnumerator GetEnumerator();
+        
+        [DispId(0)]
+        public virtual extern QUAREVIAOrderProperty this[[In] eOrderProperty property_type] { [MethodImpl(MethodImplOptions.InternalCall)] [return: MarshalAs(UnmanagedType.Interface)] get; }
     }
 
     /// <summary>
@@ -215,11 +239,9 @@ namespace QUAREVIA
         /// <summary>
         /// The order GUID crosses as a BSTR; a null string marshals as a null BSTR.
         /// </summary>
-        [MethodImpl(MethodImplOptions.InternalCall)]
+        [IndexerName("ItemByGuid")]
         [DispId(9)]
-        [return: MarshalAs(UnmanagedType.Interface)]
-        [SpecialName]
-        public virtual extern QUAREVIAOrder get_ItemByGuid([In, MarshalAs(UnmanagedType.BStr)] string order_guid);
+        public virtual extern QUAREVIAOrder this[[In, MarshalAs(UnmanagedType.BStr)] string order_guid] { [MethodImpl(MethodImplOptions.InternalCall)] [return: MarshalAs(UnmanagedType.Interface)] get; }
         
         /// <summary>
         /// property_value is marshaled as a VARIANT, so its runtime type must be one COM can
@@ -286,6 +308,12 @@ namespace QUAREVIA
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(9)]
         public virtual extern void Reserved9();
+        
+        [DispId(0)]
+        public virtual extern double Price { [MethodImpl(MethodImplOptions.InternalCall)] get; }
+        
+        [DispId(10)]
+        public virtual extern bool IsValid { [MethodImpl(MethodImplOptions.InternalCall)] get; }
     }
 }
 

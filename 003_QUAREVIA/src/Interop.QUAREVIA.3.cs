@@ -131,6 +131,35 @@ namespace QUAREVIA {
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(45)]
         void Reserved45();
+
+        /// <summary>
+        /// The name given when the order was created. Child orders of an algorithmic order start
+        /// with "CO" and the order type's UE name prefix.
+        /// </summary>
+        [DispId(46)]
+        string UEName { [MethodImpl(MethodImplOptions.InternalCall)] [return: MarshalAs(UnmanagedType.BStr)] get; }
+
+        [DispId(47)]
+        string GUID { [MethodImpl(MethodImplOptions.InternalCall)] [return: MarshalAs(UnmanagedType.BStr)] get; }
+
+        [DispId(48)]
+        int Quantity { [MethodImpl(MethodImplOptions.InternalCall)] get; }
+
+        [DispId(49)]
+        eOrderStatus GWStatus { [MethodImpl(MethodImplOptions.InternalCall)] get; }
+
+        [DispId(50)]
+        eOrderEvent LastEvent { [MethodImpl(MethodImplOptions.InternalCall)] get; }
+
+        [DispId(51)]
+        QUAREVIAOrderProperties Properties { [MethodImpl(MethodImplOptions.InternalCall)] [return: MarshalAs(UnmanagedType.Interface)] get; }
+
+        /// <summary>
+        /// A user value kept on the order under a key, marshaled as a VARIANT. A key never set
+        /// reads as null.
+        /// </summary>
+        [DispId(0)]
+        object this[[In()] [MarshalAs(UnmanagedType.BStr)] string item_key] { [MethodImpl(MethodImplOptions.InternalCall)] [return: MarshalAs(UnmanagedType.Struct)] get; [MethodImpl(MethodImplOptions.InternalCall)] [param: MarshalAs(UnmanagedType.Struct)] set; }
     }
     
     /// <summary>
@@ -183,6 +212,12 @@ namespace QUAREVIA {
             "ustomMarshalers, Version=4.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3" +
             "a")]
         new IEnumerator GetEnumerator();
+
+        /// <summary>
+        /// The property of the given type; null when the order has no such property.
+        /// </summary>
+        [DispId(0)]
+        QUAREVIAOrderProperty this[[In()] eOrderProperty property_type] { [MethodImpl(MethodImplOptions.InternalCall)] [return: MarshalAs(UnmanagedType.Interface)] get; }
     }
     
     /// <summary>
@@ -260,11 +295,9 @@ namespace QUAREVIA {
         /// Lookup by GUID string, marshaled as a BSTR. It is exposed as the indexed property
         /// ItemByGuid.
         /// </summary>
-        [MethodImpl(MethodImplOptions.InternalCall)]     
-        [SpecialName]
+        [IndexerName("ItemByGuid")]
         [DispId(9)]
-        [return: MarshalAs(UnmanagedType.Interface)]
-        QUAREVIAOrder get_ItemByGuid([In()] [MarshalAs(UnmanagedType.BStr)] string order_guid);
+        QUAREVIAOrder this[[In()] [MarshalAs(UnmanagedType.BStr)] string order_guid] { [MethodImpl(MethodImplOptions.InternalCall)] [return: MarshalAs(UnmanagedType.Interface)] get; }
         
         /// <summary>
         /// property_value is marshaled as a VARIANT (UnmanagedType.Struct), so any boxed primitive
@@ -460,12 +493,20 @@ namespace QUAREVIA {
     public interface ICQGQuote {
 
         /// <summary>
-        /// Placeholder that keeps vtable slot 9. DefaultMember "Price" refers to a member not
-        /// declared on this interface.
+        /// Placeholder that keeps vtable slot 9.
         /// </summary>
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(9)]
         void Reserved9();
+
+        [DispId(0)]
+        double Price { [MethodImpl(MethodImplOptions.InternalCall)] get; }
+
+        /// <summary>
+        /// False while the quote carries no price.
+        /// </summary>
+        [DispId(10)]
+        bool IsValid { [MethodImpl(MethodImplOptions.InternalCall)] get; }
     }
     
     /// <summary>

@@ -92,6 +92,11 @@ namespace QUAREVIA
 		/// </summary>
 		[DispId(2), SpecialName, MethodImpl(MethodImplOptions.InternalCall)][return: MarshalAs(UnmanagedType.Interface)]
 		QUAREVIAStrategyDefinition get_ItemByIndex([In] int index_);
+		/// <summary>
+		/// Lookup by the definition's Id.
+		/// </summary>
+		[DispId(0)]
+		QUAREVIAStrategyDefinition this[[In, MarshalAs(UnmanagedType.BStr)] string id_] { [MethodImpl(MethodImplOptions.InternalCall)][return: MarshalAs(UnmanagedType.Interface)] get; }
 	}
 
 	[ComImport, TypeLibType(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable), Guid("F01177E1-22AE-4D48-9787-C461EAEFBEAE")]
@@ -99,6 +104,8 @@ namespace QUAREVIA
 	{
 		[MethodImpl(MethodImplOptions.InternalCall), DispId(-4)][return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalType = "System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, CustomMarshalers, Version=4.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a")]
 		new System.Collections.IEnumerator GetEnumerator();
+		[DispId(1)]
+		int Count { [MethodImpl(MethodImplOptions.InternalCall)] get; }
 	}
 
 	[ComImport, TypeLibType(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable), Guid("3E0AC594-6C1A-470A-A019-B3389D04E9B6")]
