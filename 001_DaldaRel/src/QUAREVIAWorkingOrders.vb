@@ -409,7 +409,7 @@ Public MustInherit Class QUAREVIAWorkingOrders
             End If
 
             If (quarevia_definition.Status = eStrategyRequestStatus.srsSuccess) Then
-                For Each algo_order In m_WorkingOrdersCollection.Values
+                For Each algo_order As QUAREVIAAlgorithmicOrder In m_WorkingOrdersCollection.Values
                     algo_order.StrategyDefinitionResolved(quarevia_definition)
                 Next
             ElseIf (quarevia_definition.Status = eStrategyRequestStatus.srsFailed) Then
