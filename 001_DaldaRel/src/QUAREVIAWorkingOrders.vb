@@ -754,7 +754,7 @@ Public MustInherit Class QUAREVIAWorkingOrders
     Private Sub InitializeCQGCEL()
         RaiseEvent ShowMessage(Me, New MessagingEventArgs("Initializing CQGCEL...", eLogLevel.llInfo, eMessageAccessibilityLevel.malAll))
 
-        m_CEL = DirectCast(Activator.CreateInstance(Type.GetTypeFromCLSID(New Guid("66788B5C-4C99-4663-84C2-7DEDF4EA30F8"))), QUAREVIA.CQGCEL)
+        m_CEL = DirectCast(CreateObject("QUAREVIA.CQGCEL"), QUAREVIA.CQGCEL)
 
         ' Config CEL.
         With m_CEL.APIConfiguration
