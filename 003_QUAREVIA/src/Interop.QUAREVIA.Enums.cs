@@ -14,7 +14,7 @@ namespace QUAREVIA
 	/// <summary>Callers print a type without its first 2 characters ("ot").</summary>
 	public enum eOrderType { otMarket, otLimit, otStop, otStopLimit }
 
-	public enum eOrderStatus { osInOrderBook, osFilled, osCanceled }
+	public enum eOrderStatus { osInOrderBook, osFilled, osCanceled, osRejectGW }
 
 	public enum eOrderEvent { oeAckPlace, oeFill, oeAckCan, oeRejCan, oeRejMod, oeRejectGW, oeRejectFCM, oeExpired, oeRemoved }
 

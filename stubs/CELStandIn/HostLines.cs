@@ -83,10 +83,10 @@ namespace CELStandIn
 
         private static void ReadLines()
         {
-            string line;
             // Console.In is read anew for each line, so a reader set with Console.SetIn is used.
-            while ((line = Console.In.ReadLine()) != null)
+            for (string read; (read = Console.In.ReadLine()) != null;)
             {
+                string line = read;
                 CQGCELStandIn target;
                 lock (s_Lock) target = s_Target;
                 if (string.IsNullOrWhiteSpace(line)) continue;

@@ -121,12 +121,12 @@ namespace CELStandIn
 
         public void Modify(QUAREVIAOrderModify modify)
         {
-            var changes = (StandInOrderModify)modify;
+            var changes = ((StandInOrderModify)modify).Properties;
             if (!IsWorking) return;
             var old = Snapshot();
-            if (changes.Quantity.HasValue) Quantity = Math.Max(changes.Quantity.Value, FilledQuantity);
-            if (changes.LimitPrice.HasValue) LimitPrice = changes.LimitPrice;
-            if (changes.StopPrice.HasValue) StopPrice = changes.StopPrice;
+            Quantity = Math.Max(Convert.ToInt32(changes[eOrderProperty.opQuantity].Value, CultureInfo.InvariantCulture), FilledQuantity);
+            if (LimitPrice.HasValue) LimitPrice = Convert.ToDouble(changes[eOrderProperty.opLimitPrice].Value, CultureInfo.InvariantCulture);
+            if (StopPrice.HasValue) StopPrice = Convert.ToDouble(changes[eOrderProperty.opStopPrice].Value, CultureInfo.InvariantCulture);
             SetState(FilledQuantity == Quantity ? eOrderStatus.osFilled : eOrderStatus.osInOrderBook, LastEvent);
             m_CEL.RaiseOrderChanged(eChangeType.ctChanged, this, old, null, null);
         }
@@ -139,35 +139,39 @@ namespace CELStandIn
             GWStatus.ToString().Substring(2), AlgoDescription, MiFIDId ?? "-");
     }
 
-    /// <summary>An order's properties: live, or a snapshot of them before a change.</summary>
+    /// <summary>
+    /// An order's properties: live (settable until the order is placed), or a copy of their values
+    /// now (settable for a modify, read-only as the properties before a change).
+    /// </summary>
     internal class StandInOrderProperties : QUAREVIAOrderProperties
     {
         private readonly Dictionary<eOrderProperty, StandInOrderProperty> m_Items = new Dictionary<eOrderProperty, StandInOrderProperty>();
 
-        public StandInOrderProperties(StandInOrder order, bool snapshot = false)
+        public StandInOrderProperties(StandInOrder order, bool copy = false, bool settable = false)
         {
-            Add(order, eOrderProperty.opQuantity, () => order.Quantity, v => order.Quantity = Convert.ToInt32(v), snapshot);
-            if (order.LimitPrice.HasValue || snapshot)
-                Add(order, eOrderProperty.opLimitPrice, () => order.LimitPrice, v => order.LimitPrice = Convert.ToDouble(v), snapshot);
-            if (order.StopPrice.HasValue || snapshot)
-                Add(order, eOrderProperty.opStopPrice, () => order.StopPrice, v => order.StopPrice = Convert.ToDouble(v), snapshot);
-            Add(order, eOrderProperty.opSpeculationType, () => order.SpeculationType, v => order.SpeculationType = v, snapshot);
-            Add(order, eOrderProperty.opOpenCloseInstruction, () => order.OpenCloseInstruction, v => order.OpenCloseInstruction = v, snapshot);
-        }
-
-        private void Add(StandInOrder order, eOrderProperty type, Func<object> get, Action<object> set, bool snapshot)
-        {
-            if (snapshot)
+            void Add(eOrderProperty type, Func<object> get, Action<object> set)
             {
-                var value = get();
-                if (value != null) m_Items[type] = new StandInOrderProperty(type, () => value, null);
+                if (!copy)
+                {
+                    m_Items[type] = new StandInOrderProperty(type, get, set, () => !order.Placed);
+                    return;
+                }
+                object value = get();
+                m_Items[type] = new StandInOrderProperty(type, () => value, v => value = v, () => settable);
             }
-            else m_Items[type] = new StandInOrderProperty(type, get, v => { if (!order.Placed) set(v); });
+
+            Add(eOrderProperty.opQuantity, () => order.Quantity, v => order.Quantity = Convert.ToInt32(v, CultureInfo.InvariantCulture));
+            if (order.LimitPrice.HasValue)
+                Add(eOrderProperty.opLimitPrice, () => order.LimitPrice, v => order.LimitPrice = Convert.ToDouble(v, CultureInfo.InvariantCulture));
+            if (order.StopPrice.HasValue)
+                Add(eOrderProperty.opStopPrice, () => order.StopPrice, v => order.StopPrice = Convert.ToDouble(v, CultureInfo.InvariantCulture));
+            Add(eOrderProperty.opSpeculationType, () => order.SpeculationType, v => order.SpeculationType = v);
+            Add(eOrderProperty.opOpenCloseInstruction, () => order.OpenCloseInstruction, v => order.OpenCloseInstruction = v);
         }
 
         /// <summary>Nothing for a property that the order doesn't have.</summary>
         public QUAREVIAOrderProperty this[eOrderProperty property_type] =>
-            m_Items.TryGetValue(property_type, out var item) && (item.Value != null) ? item : null;
+            m_Items.TryGetValue(property_type, out var item) ? item : null;
 
         public IEnumerator GetEnumerator() => m_Items.Values.GetEnumerator();
     }
@@ -176,35 +180,41 @@ namespace CELStandIn
     {
         private readonly Func<object> m_Get;
         private readonly Action<object> m_Set;
+        private readonly Func<bool> m_CanBeSet;
 
-        public StandInOrderProperty(eOrderProperty type, Func<object> get, Action<object> set)
+        public StandInOrderProperty(eOrderProperty type, Func<object> get, Action<object> set, Func<bool> can_be_set)
         {
             Type = type;
             m_Get = get;
             m_Set = set;
+            m_CanBeSet = can_be_set;
         }
 
         public eOrderProperty Type { get; }
-        public bool CanBeSet => m_Set != null;
+        public bool CanBeSet => m_CanBeSet();
 
         public object Value
         {
             get => m_Get();
             set
             {
-                if (m_Set == null) throw new InvalidOperationException("The property " + Type + " can't be set.");
+                if (!CanBeSet) throw new InvalidOperationException("The property " + Type + " can't be set now.");
                 m_Set(value);
             }
         }
     }
 
+    /// <summary>The changes of a modify: a settable copy of the order's properties.</summary>
     internal class StandInOrderModify : QUAREVIAOrderModify
     {
-        public StandInOrderModify(StandInOrder order) => Order = order;
+        public StandInOrderModify(StandInOrder order)
+        {
+            Order = order;
+            Properties = new StandInOrderProperties(order, true, true);
+        }
+
         public StandInOrder Order { get; }
-        public int? Quantity { get; set; }
-        public double? LimitPrice { get; set; }
-        public double? StopPrice { get; set; }
+        public QUAREVIAOrderProperties Properties { get; }
     }
 
     internal class StandInFill : QUAREVIAFill
