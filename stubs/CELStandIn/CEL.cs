@@ -6,7 +6,6 @@ using System.Collections.Generic;
 using System.Globalization;
 using System.Linq;
 using System.Runtime.InteropServices;
-using System.Threading;
 using System.Windows.Forms;
 using QUAREVIA;
 
@@ -45,7 +44,7 @@ namespace CELStandIn
 
         #endregion
 
-        private SynchronizationContext m_Context;
+        private Control m_Invoker;
         private bool m_IsStarted;
         internal readonly StandInAPIConfig m_Config = new StandInAPIConfig();
         internal readonly StandInEnvironment m_Environment = new StandInEnvironment();
@@ -60,8 +59,11 @@ namespace CELStandIn
 
         public void Startup()
         {
-            // Events come on the thread that started the CEL: the forms' thread.
-            m_Context = SynchronizationContext.Current ?? new WindowsFormsSynchronizationContext();
+            // Events come on the thread that started the CEL: the forms' thread. A control made
+            // here carries them (Mono's WindowsFormsSynchronizationContext posts to the thread
+            // that first made one, which need not be this one).
+            m_Invoker = new Control();
+            m_Invoker.CreateControl();
             m_IsStarted = true;
             HostLineReader.Attach(this);
             Post(() => CELStarted?.Invoke());
@@ -73,6 +75,7 @@ namespace CELStandIn
         {
             m_IsStarted = false;
             HostLineReader.Detach(this);
+            m_Invoker.Dispose();
         }
 
         public bool IsStarted => m_IsStarted;
@@ -80,12 +83,13 @@ namespace CELStandIn
         /// <summary>Runs the action later on the starting thread, while the CEL is started.</summary>
         internal void Post(Action action)
         {
-            m_Context?.Post(_ =>
+            if (!m_IsStarted) return;
+            m_Invoker.BeginInvoke((MethodInvoker)(() =>
             {
                 if (!m_IsStarted) return;
                 try { action(); }
                 catch (Exception ex) { Console.Error.WriteLine("CEL stand-in: " + ex.Message); }
-            }, null);
+            }));
         }
 
         private void SetDataStatus(eConnectionStatus status)
@@ -185,15 +189,19 @@ namespace CELStandIn
 
         #region Order events
 
-        /// <summary>Raises OrderChanged later and prints it on standard output as one line.</summary>
+        /// <summary>
+        /// Raises OrderChanged later and prints it then on standard output as one line, with the
+        /// order as it is now.
+        /// </summary>
         internal void RaiseOrderChanged(eChangeType change_type, StandInOrder order, StandInOrderProperties old_properties,
                                         StandInFill fill, StandInError error)
         {
+            var text = string.Format("OrderChanged {0} {1}{2}{3}", change_type.ToString().Substring(2), order.Listing(),
+                fill == null ? "" : " fill=" + fill.Quantity + "@" + Text(fill.Price),
+                error == null ? "" : " error=\"" + error.Description + "\"");
             Post(() =>
             {
-                Console.Out.WriteLine("OrderChanged {0} {1}{2}{3}", change_type.ToString().Substring(2), order.Listing(),
-                    fill == null ? "" : " fill=" + fill.Quantity + "@" + Text(fill.Price),
-                    error == null ? "" : " error=\"" + error.Description + "\"");
+                Console.Out.WriteLine(text);
                 OrderChanged?.Invoke(change_type, order, old_properties, fill, error);
             });
         }
