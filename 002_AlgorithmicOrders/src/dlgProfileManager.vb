@@ -23,10 +23,10 @@ Public Class dlgProfileManager
     Private Sub dlgProfielManager_FormClosing(ByVal sender As Object, _
                                              ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Try
-            ' Cancel and Escape give DialogResult.No, so nothing is written back. Only closes with
-            ' CloseReason.None go on, such as the OK button.
+            ' Cancel and Escape give DialogResult.No, so nothing is written back. Only the OK button
+            ' goes on (its close reason is None under .NET and UserClosing under Mono).
             If (DialogResult.No = Me.DialogResult) OrElse _
-               (CloseReason.None <> e.CloseReason) Then
+               (DialogResult.OK <> Me.DialogResult) Then
                 Exit Sub
             End If
             If m_CustomProperties.Instance <> nudInstance.Value Then

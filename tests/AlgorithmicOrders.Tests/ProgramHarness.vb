@@ -108,6 +108,26 @@ Public NotInheritable Class ProgramHarness
     End Function
 
     ''' <summary>
+    ''' Starts the program through its own Sub Main, on a forms thread of its own that ends when
+    ''' the main form closes; the shipped files are installed first.
+    ''' </summary>
+    Public Shared Function StartMain() As ProgramHarness
+        EnsureFormsThread()
+        InstallShippedFiles()
+
+        Dim harness As New ProgramHarness
+        harness.m_OutputStart = s_Output.GetStringBuilder().Length
+        modMain.frmMain = Nothing
+        Dim mainThread As New Thread(AddressOf modMain.Main)
+        mainThread.IsBackground = True
+        mainThread.SetApartmentState(ApartmentState.STA)
+        mainThread.Start()
+        harness.WaitFor(Function() modMain.frmMain IsNot Nothing AndAlso modMain.frmMain.IsHandleCreated)
+        harness.m_MainForm = modMain.frmMain
+        Return harness
+    End Function
+
+    ''' <summary>
     ''' Starts the program and makes it ready for orders: one account (gateway ID 101) is
     ''' reported, and the log says that algorithmic orders can be placed.
     ''' </summary>
@@ -147,14 +167,21 @@ Public NotInheritable Class ProgramHarness
         Next
     End Sub
 
-    ''' <summary>Runs an action on the forms thread and waits for it.</summary>
+    ''' <summary>Runs an action on the program's forms thread and waits for it.</summary>
     Public Sub Invoke(ByVal action As Action)
-        s_Invoker.Invoke(action)
+        Invoker.Invoke(action)
     End Sub
 
     Public Function Invoke(Of T)(ByVal func As Func(Of T)) As T
-        Return DirectCast(s_Invoker.Invoke(func), T)
+        Return DirectCast(Invoker.Invoke(func), T)
     End Function
+
+    ''' <summary>The main form while it is up (it may run on a thread of its own), else the forms thread's control.</summary>
+    Private ReadOnly Property Invoker As Control
+        Get
+            Return If(m_MainForm IsNot Nothing AndAlso m_MainForm.IsHandleCreated, DirectCast(m_MainForm, Control), s_Invoker)
+        End Get
+    End Property
 
     ''' <summary>
     ''' Waits, while the forms thread runs its message loop, until the condition holds; False
