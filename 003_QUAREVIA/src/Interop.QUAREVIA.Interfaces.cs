@@ -61,7 +61,13 @@ namespace QUAREVIA
 	public interface ICQGQFormulaDefinition { }
 
 	[ComImport, Guid("DBA8A58D-7B32-434F-8E05-A0EF8F59F7D9"), TypeLibType(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable)]
-	public interface ICQGOrderModify { }
+	public interface ICQGOrderModify
+	{
+		/// <summary>
+		/// The order's properties as they will be after Modify; set the ones to change.
+		/// </summary>
+		[DispId(1)] QUAREVIAOrderProperties Properties { [return: MarshalAs(UnmanagedType.Interface)] get; }
+	}
 
 	[ComImport, Guid("FEAE298C-97A1-4FEE-890F-7A85347DDC04"), TypeLibType(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable)]
 	public interface ICQGPosition { }

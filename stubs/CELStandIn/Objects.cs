@@ -53,7 +53,6 @@ namespace CELStandIn
             m_CEL = cel;
             Number = number;
             GUID = Guid.NewGuid().ToString("B").ToUpperInvariant();
-            Properties = new StandInOrderProperties(this);
         }
 
         public int Number { get; }
@@ -74,7 +73,8 @@ namespace CELStandIn
         public object SpeculationType { get; set; }
         public object OpenCloseInstruction { get; set; }
         public bool Placed { get; private set; }
-        public QUAREVIAOrderProperties Properties { get; }
+        /// <summary>Made anew on each read, so that it has the prices set after the constructor.</summary>
+        public QUAREVIAOrderProperties Properties => new StandInOrderProperties(this);
         public void Activate() => throw new NotSupportedException();
         public void SendCareOrderAck() => throw new NotSupportedException();
         public void Reserved45() => throw new NotSupportedException();
