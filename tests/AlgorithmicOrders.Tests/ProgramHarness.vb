@@ -109,10 +109,13 @@ Public NotInheritable Class ProgramHarness
 
     ''' <summary>
     ''' Starts the program and makes it ready for orders: one account (gateway ID 101) is
-    ''' reported, and the log says that algorithmic orders can be placed.
+    ''' reported, and the log says that algorithmic orders can be placed. The settings' AOMode is
+    ''' the given mode.
     ''' </summary>
-    Public Shared Function StartReady() As ProgramHarness
-        Dim harness As ProgramHarness = Start()
+    Public Shared Function StartReady(Optional ByVal mode As Byte = 0) As ProgramHarness
+        InstallShippedFiles()
+        modAlgorithmicOrderHelper.UpdateAppSettings("AOMode", CStr(mode))
+        Dim harness As ProgramHarness = Start(False)
         harness.Send("account 101 FCM101 Test account")
         If (Not harness.WaitForLog("Now you can place algorithmic orders...")) Then
             Throw New TimeoutException("The program did not get ready:" & vbCrLf & harness.Log)
