@@ -31,10 +31,10 @@ Public Class IcebergOrderTests
     Public Sub Mode1SlicesAreRandomBetweenMinAndMaxSizeUntilAllIsFilled()
         Using program As ProgramHarness = ProgramHarness.StartReady(1)
             program.Send(QUOTE, "place 101 EP sell 20 limit 5010 IcebergMinSize=2 IcebergMaxSize=4")
-            Dim filled As Integer = 0
+            Dim filled As Integer = 0, n As Integer = 0
             Do While (filled < 20)
-                Dim n As Integer = Added(program).Count + 1
-                Assert.True(program.WaitFor(Function() Added(program).Count = n), program.Output)
+                n += 1
+                Assert.True(program.WaitFor(Function() Added(program).Count >= n), program.Output)
                 Dim qty As Integer = Added(program)(n - 1)
                 ' The last slice may be smaller: it takes what is left.
                 Assert.InRange(qty, Math.Min(2, 20 - filled), Math.Min(4, 20 - filled))
