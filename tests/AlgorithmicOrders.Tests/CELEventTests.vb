@@ -63,6 +63,19 @@ Public Class CELEventTests
     End Sub
 
     <Fact>
+    Public Sub CancellingAnAlgorithmicOrderCancelsItsChildAsItsOwnCancel()
+        Using program As ProgramHarness = ProgramHarness.StartReady()
+            program.Send("quote EP 0.25 4999.75 5000 5000", "place 101 EP buy 10 limit 5000 IcebergSize=4")
+            Assert.True(program.WaitForOutput("OrderChanged Added #1 COICBG00010001-1"))
+
+            program.Invoke(Sub() program.WorkingOrders.Cancel("0001"))
+            Assert.True(program.WaitForOutput("OrderChanged Changed #1 COICBG00010001-1 account=101 instrument=EP side=Buy type=Limit qty=4 limit=4999.75 stop=- filled=0 status=Canceled"))
+            Dim child As QUAREVIA.QUAREVIAOrder = program.CEL.Orders.Cast(Of QUAREVIA.QUAREVIAOrder)().Single()
+            Assert.Equal(True, child(QUAREVIAAlgorithmicOrder.ORDER_CANCELED_FROM_AO_KEY))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub AllOrdersCanceledStopsTheOrdersOfItsSideAccountAndInstrument()
         Using program As ProgramHarness = ProgramHarness.StartReady()
             program.Send("quote EP 0.25 - - -", "quote CL 0.01 - - -", _
