@@ -24,10 +24,7 @@ Public Class ProgramTests
                                     "Max Quantity=100; Iceberg Min Size=1; Iceberg Max Size=5; Use Fixed Price=False; Respect Price Changes=False", _
                                     "Max Quantity=100; Iceberg Min Size=1; Iceberg Max Size=5; Distance from Market=2; Release Time=5; Payup Time=2; Payup Distance=1; Percentage=10"}
         For mode As Integer = 1 To 2
-            ProgramHarness.InstallShippedFiles()
-            UpdateAppSettings("AOMode", CStr(mode))
-            Using program As ProgramHarness = ProgramHarness.Start(False)
-                Assert.True(program.WaitForOutput("Registered ICBG (Iceberg) "))
+            Using program As ProgramHarness = ProgramHarness.StartReady(CByte(mode))
                 Assert.Contains(": " & expected(mode) & vbLf, program.Output.Replace(vbCrLf, vbLf))
             End Using
         Next
