@@ -38,4 +38,10 @@ if [ -z "${DISPLAY:-}" ]; then
 fi
 
 export MONO_IOMAP=all
-exec mono "$exe" "$@"
+status=0
+mono "$exe" "$@" || status=$?
+# Restart starts the program anew in this process group: stay in the foreground while it runs,
+# so that it keeps reading this standard input.
+pgid=$(ps -o pgid= $$ | tr -d ' ')
+while pgrep -g "$pgid" -f 'AlgoOrder-ICBG\.exe' >/dev/null; do sleep 1; done
+exit "$status"
