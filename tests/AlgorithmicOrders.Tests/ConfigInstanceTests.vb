@@ -1,19 +1,12 @@
 ''' <summary>
-''' The files are written to the per-user folder that other tests read, so this runs alone.
+''' The files are written to the per-user folder that other tests read; the tests run one at a
+''' time (see ProgramHarness).
 ''' </summary>
-<CollectionDefinition("Custom properties files", DisableParallelization:=True)>
-Public Class CustomPropertiesFilesCollection
-End Class
-
-<Collection("Custom properties files")>
 Public Class ConfigInstanceTests
 
     <Fact>
     Public Sub InstanceChoiceListsDefaultAndEachInstanceFile()
-        ' Under the test runner there is no entry assembly, so Application.ProductName, read in
-        ' DaldaRel, is DaldaRel's product.
-        Dim product As String = GetType(dlgSelectConfigInstance).Assembly.GetCustomAttributes(GetType(Reflection.AssemblyProductAttribute), False).
-                                Cast(Of Reflection.AssemblyProductAttribute)().First().Product
+        Dim product As String = ProgramHarness.ProductName
         Dim folder As String = IO.Path.GetDirectoryName(GetXMLFileName(product))
         Dim files As String() = {GetXMLFileName(product, 10), GetXMLFileName(product, 2),
                                  IO.Path.Combine(folder, product & " CustomProperties_old.xml")}
