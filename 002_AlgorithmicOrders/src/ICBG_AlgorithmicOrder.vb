@@ -135,6 +135,13 @@ Public Class ICBG_AlgorithmicOrder
         End If
     End Sub
 
+    ''' <summary>
+    ''' The order's quantity: a child order is only one slice of it.
+    ''' </summary>
+    Public Overrides Function GetQuantity() As Double
+        Return Me.Parameters.Quantity
+    End Function
+
 #End Region
 
 #Region " Timers "

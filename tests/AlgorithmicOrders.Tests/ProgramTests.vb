@@ -141,6 +141,8 @@ Public Class ProgramTests
 
             program.Send("place 101 EP buy 10 limit 5000 IcebergSize=2")
             Assert.True(program.WaitForLog("id='0001'"))
+            program.Send("fill 1 2 4999.75")
+            Assert.True(program.WaitForOutput("OrderChanged Added #2 "))
             ClickMenu(program, "tsmiMonitor")
             Dim monitor As frmMonitor = WaitForForm(Of frmMonitor)()
             Dim orders As ListView = GetStrongTypedControlByName(Of ListView)(monitor, "lsvOrders")
@@ -148,6 +150,9 @@ Public Class ProgramTests
                                Assert.Equal({"0001"}, orders.Items.Cast(Of ListViewItem).Select(Function(i) i.Name))
                                Assert.True(orders.Columns.ContainsKey("Iceberg Size"))
                                Assert.False(orders.Columns.ContainsKey("Iceberg Min Size"))
+                               ' Total Quantity is the order's, not the working slice's.
+                               Dim cell = Function(header As String) orders.Items(0).SubItems(orders.Columns.Cast(Of ColumnHeader).First(Function(c) c.Text = header).Index).Text
+                               Assert.Equal({"10", "2"}, {cell("Total Quantity"), cell("Filled Quantity")})
                                orders.Items(0).Checked = True
                                GetStrongTypedControlByName(Of Button)(monitor, "btnCancelSelectedOrders").PerformClick()
                                Assert.Equal(0, orders.Items.Count)
