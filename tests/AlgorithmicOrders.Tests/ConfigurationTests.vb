@@ -42,4 +42,23 @@ Public Class ConfigurationTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub TheLogKeepsToTheLevelFileSizeAndFilesCountOfTheSettings()
+        ProgramHarness.InstallShippedFiles()
+        UpdateAppSettings("LogLevel", "Warning")
+        UpdateAppSettings("LogFileSize", "1")
+        UpdateAppSettings("LogFilesCount", "2")
+        Using program As ProgramHarness = ProgramHarness.Start(False)
+            ' Sixty entries of 60 bytes rotate a 1 KB file three times; the size check counts the
+            ' message alone, and at this length a file stops at 1020 bytes.
+            program.Send(Enumerable.Range(1, 60).Select(Function(i) "error 7 Quote feed lost " & i.ToString("00")).ToArray())
+            Assert.True(program.WaitForLog("Data Error - Quote feed lost 60"))
+
+            Dim files As String() = IO.Directory.GetFiles(ProgramHarness.LogsFolder)
+            Assert.Equal({2, 1}, {files.Count(Function(f) f.EndsWith("].log")), files.Count(Function(f) Not f.EndsWith("].log"))})
+            Assert.All(files, Sub(f) Assert.InRange(New IO.FileInfo(f).Length, 1L, 1024L))
+            Assert.DoesNotContain("Info" & vbTab, program.Log)
+        End Using
+    End Sub
+
 End Class
