@@ -12,10 +12,10 @@ Public Class CELEventTests
             Assert.Contains("GW Connection is Up", program.Log)
 
             program.Send("data down", "gw down", "gw up")
-            Assert.True(program.WaitFor(Function() Count(program.Log, "Getting accounts...") = 2))
+            Assert.True(program.WaitFor(Function() program.LogCount("Getting accounts...") = 2))
             Assert.Contains("Warning" & vbTab & "-" & vbTab & "Data Connection is Down." & vbTab & "Waiting for data connection...", program.Log)
             Assert.Contains("GW Connection is Down, please log on to GW", program.Log)
-            Assert.Equal(1, Count(program.Log, "Registering Iceberg algorithmic order..."))
+            Assert.Equal(1, program.LogCount("Registering Iceberg algorithmic order..."))
         End Using
     End Sub
 
@@ -110,10 +110,6 @@ Public Class CELEventTests
     Private Shared Function Stopped(ByVal program As ProgramHarness) As List(Of String)
         Return (From m As Text.RegularExpressions.Match In Text.RegularExpressions.Regex.Matches(program.Log, "algorithmic order stopped on .*?id='(\d+)'") _
                 Select m.Groups(1).Value).ToList()
-    End Function
-
-    Private Shared Function Count(ByVal text As String, ByVal part As String) As Integer
-        Return (text.Length - text.Replace(part, "").Length) \ part.Length
     End Function
 
 End Class

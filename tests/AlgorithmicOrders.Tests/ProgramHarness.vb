@@ -229,6 +229,12 @@ Public NotInheritable Class ProgramHarness
         End Get
     End Property
 
+    ''' <summary>How many times the text stands in the log.</summary>
+    Public Function LogCount(ByVal text As String) As Integer
+        Dim logText As String = Log
+        Return (logText.Length - logText.Replace(text, "").Length) \ text.Length
+    End Function
+
     ''' <summary>What the stand-in printed on standard output since this program started.</summary>
     Public ReadOnly Property Output As String
         Get

@@ -42,7 +42,7 @@ Public Class ProgramTests
 
             ClickMenu(program, "tsmiShowLogs")
             ClickMenu(program, "tsmiHelp")
-            Assert.True(program.WaitFor(Function() Count(program.Log, "Error" & vbTab & "-" & vbTab) = 2))
+            Assert.True(program.WaitFor(Function() program.LogCount("Error" & vbTab & "-" & vbTab) = 2))
         End Using
     End Sub
 
@@ -204,10 +204,6 @@ Public Class ProgramTests
     Private Shared Sub AnswerNo(ByVal box As Form)
         box.BeginInvoke(New Action(AddressOf box.Controls.OfType(Of Button).First(Function(b) b.Text = "No").PerformClick))
     End Sub
-
-    Private Shared Function Count(ByVal text As String, ByVal part As String) As Integer
-        Return (text.Length - text.Replace(part, "").Length) \ part.Length
-    End Function
 
 #End Region
 
