@@ -173,9 +173,9 @@ Public MustInherit Class QUAREVIAAlgorithmicOrder
     ''' <remarks></remarks>
     Public Overridable Sub SetFinalizedQuantity(quareviaOrder As QUAREVIA.QUAREVIAOrder)
         If quareviaOrder IsNot Nothing Then
-            ' Adds the order's full quantity to the running total. Passing the same order twice
-            ' counts it twice.
-            m_FinalizedQuantity += CType(quareviaOrder.Quantity, UInteger)
+            ' Adds the order's unfilled quantity to the running total, since its fills are
+            ' already counted. Passing the same order twice counts it twice.
+            m_FinalizedQuantity += CType(quareviaOrder.Quantity - quareviaOrder.FilledQuantity, UInteger)
         End If
     End Sub
 

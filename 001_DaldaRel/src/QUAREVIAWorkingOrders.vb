@@ -156,6 +156,8 @@ Public MustInherit Class QUAREVIAWorkingOrders
                         (m_DataConnectionStatus = eConnectionStatus.csConnectionUp AndAlso new_status < eConnectionStatus.csConnectionNotLoggedOn)) Then _
                             RaiseEvent ShowMessage(Me, New MessagingEventArgs(String.Format("Data Connection is {0}.{1}Waiting for data connection...", new_status.ToString.Substring(12), vbCrLf), eLogLevel.llWarning, eMessageAccessibilityLevel.malAll))
             End Select
+
+            m_DataConnectionStatus = new_status
         Catch ex As Exception
             RaiseEvent ShowMessage(Me, New MessagingEventArgs(ex.Message, eLogLevel.llError, eMessageAccessibilityLevel.malAll))
         End Try
@@ -183,6 +185,8 @@ Public MustInherit Class QUAREVIAWorkingOrders
                         (m_GWConnectionStatus = eConnectionStatus.csConnectionUp AndAlso new_status < eConnectionStatus.csConnectionNotLoggedOn)) Then _
                             RaiseEvent ShowMessage(Me, New MessagingEventArgs(String.Format("GW Connection is {0}, please log on to GW from CQGIC.{1}Waiting for GW connection...", new_status.ToString.Substring(12), vbCrLf), eLogLevel.llWarning, eMessageAccessibilityLevel.malAll))
             End Select
+
+            m_GWConnectionStatus = new_status
         Catch ex As Exception
             RaiseEvent ShowMessage(Me, New MessagingEventArgs(ex.Message, eLogLevel.llError, eMessageAccessibilityLevel.malAll))
         End Try
@@ -301,9 +305,11 @@ Public MustInherit Class QUAREVIAWorkingOrders
             Dim algo_order As QUAREVIAAlgorithmicOrder = Me.Item(ue_prefix.Substring(ue_prefix.Length - (modeIndexLength + algoOrderIDLength), algoOrderIDLength))
 
             ' A prefix such as "AB" also matches orders whose prefix is "AB2", because only
-            ' the leading characters are compared. The type GUID check drops orders that
-            ' belong to another algo order type or instance.
-            If ((algo_order Is Nothing) OrElse (algo_order.AlgoOrderTypeGUID <> m_AO_GUID)) Then Return
+            ' the leading characters are compared. So only the 8 digits may follow the prefix,
+            ' alone or after the "Q" of a liquidation order.
+            Dim ue_suffix As String = ue_prefix.Substring(co_length + prefix_length)
+            If ((algo_order Is Nothing) OrElse (algo_order.AlgoOrderTypeGUID <> m_AO_GUID) OrElse _
+                Not (ue_suffix Like "########" OrElse ue_suffix Like "Q########")) Then Return
 
             ' Remember the ID.
             Dim a_o_id As String = algo_order.ID

@@ -75,7 +75,7 @@ Public Class frmConfigurationManager
 
     Private Sub frmConfigurationManager_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         Try
-            If (Me.m_ConfigurationParameters.HasChanges AndAlso _
+            If (Me.HasUnsavedChanges() AndAlso _
                 CloseReason.UserClosing = e.CloseReason AndAlso _
                Not e.Cancel AndAlso DialogResult.Yes = MessageBox.Show("Do you want to save configuration settings before closing?", Me.Name, MessageBoxButtons.YesNo, MessageBoxIcon.Question)) Then
                 ' Saving here sets DialogResult but does not cancel the close.
@@ -85,6 +85,21 @@ Public Class frmConfigurationManager
             Me.ShowErrorMessage(String.Format("Failed to close configuration manager: {0}", ex.Message))
         End Try
     End Sub
+
+    '*********************************************************************************
+
+    ''' <summary>
+    ''' Whether Save would change the parameters: a control holds a value other than theirs.
+    ''' </summary>
+    Private Function HasUnsavedChanges() As Boolean
+        With Me.m_ConfigurationParameters
+            Return Me.txtLongName.Text <> .AlgoOrderLongName OrElse Me.txtShortName.Text <> .AlgoOrderShortName OrElse _
+                   CByte(IIf(Me.cmbMode.Items.Count > 0, Me.cmbMode.SelectedIndex, 0)) <> .AlgoOrderMode OrElse _
+                   Logger.StringToLogLevel(Me.cmbBalloonTipLevel.Text) <> .BalloonTipLevel OrElse _
+                   Logger.StringToLogLevel(Me.cmbLogLevel.Text) <> .LogLevel OrElse _
+                   Me.nudLogFileSize.Value <> .LogFileSize OrElse Me.nudLogFilesCount.Value <> .LogFilesCount
+        End With
+    End Function
 
     '*********************************************************************************
 

@@ -230,7 +230,7 @@ Partial Public Class frmMainForm
             End If
 
         Catch ex As QUAREVIAAlgorithmicOrderException
-            ProcessMessage(String.Format("{0}{1}{2}", ex.Message, vbCrLf, ex.InnerException.Message), eLogLevel.llError)
+            ProcessMessage(If(ex.InnerException Is Nothing, ex.Message, String.Format("{0}{1}{2}", ex.Message, vbCrLf, ex.InnerException.Message)), eLogLevel.llError)
         Catch ex As Exception
             ProcessMessage(ex.Message, eLogLevel.llError)
         End Try
@@ -303,7 +303,9 @@ Partial Public Class frmMainForm
 #Region "Tray menu items processing"
     Private Sub tsmiAbout_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmiAbout.Click
         Try
-            SafeOpenDialog(New abAbout(My.Application.Info), tsmiAbout)
+            Using about As New abAbout(My.Application.Info)
+                SafeOpenDialog(about, tsmiAbout)
+            End Using
         Catch ex As Exception
             ProcessMessage(ex.Message, eLogLevel.llError)
         End Try
@@ -327,7 +329,9 @@ Partial Public Class frmMainForm
 
     Private Sub tsmiConfigurationManager_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmiConfigurationManager.Click
         Try
-            SafeOpenDialog(New frmConfigurationManager(m_ConfigurationParameters), tsmiConfigurationManager)
+            Using manager As New frmConfigurationManager(m_ConfigurationParameters)
+                SafeOpenDialog(manager, tsmiConfigurationManager)
+            End Using
         Catch ex As Exception
             ProcessMessage(ex.Message, eLogLevel.llError)
         End Try

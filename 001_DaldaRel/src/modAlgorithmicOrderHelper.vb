@@ -47,7 +47,8 @@ Public Module modAlgorithmicOrderHelper
                             If QUAREVIA.eOrderSide.osdUndefined = sideToCalculateFromMarket Then
                                 Return curValue * .TickSize
                             Else
-                                Dim marketPrice As Double
+                                ' Without a valid trade, ask or bid the price stays NaN.
+                                Dim marketPrice As Double = Double.NaN
                                 If .Trade.IsValid Then
                                     marketPrice = .Trade.Price
                                 ElseIf .Ask.IsValid Then
@@ -314,11 +315,11 @@ Public Module modAlgorithmicOrderHelper
         doc.XmlResolver = Nothing
         doc.Load(configFile)
 
-        For Each el As XmlElement In doc.DocumentElement
+        For Each el As XmlNode In doc.DocumentElement
             If el.Name = "appSettings" Then
                 For Each node As XmlNode In el.ChildNodes
-                    If XmlNodeType.Element = node.NodeType Then
-                        ' Key and value are taken by attribute position, not name; an element
+                    If XmlNodeType.Element = node.NodeType AndAlso node.Name = "add" Then
+                        ' Key and value are taken by attribute position, not name; an add element
                         ' with fewer than two attributes throws.
                         curAppSettings.Add(New System.Configuration.KeyValueConfigurationElement(node.Attributes(0).Value, node.Attributes(1).Value))
                     End If
@@ -339,10 +340,10 @@ Public Module modAlgorithmicOrderHelper
         doc.XmlResolver = Nothing
         doc.Load(configFile)
 
-        For Each el As XmlElement In doc.DocumentElement
+        For Each el As XmlNode In doc.DocumentElement
             If el.Name = "appSettings" Then
                 For Each node As XmlNode In el.ChildNodes
-                    If XmlNodeType.Element = node.NodeType Then
+                    If XmlNodeType.Element = node.NodeType AndAlso node.Name = "add" Then
                         ' Only the first matching key is changed; an unknown key adds nothing,
                         ' yet the file is still saved.
                         If (keyName = node.Attributes(0).Value) Then

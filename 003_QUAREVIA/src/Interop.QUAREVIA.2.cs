@@ -129,6 +129,9 @@ namespace QUAREVIA
         
         [DispId(0)]
         public virtual extern object this[[In, MarshalAs(UnmanagedType.BStr)] string item_key] { [MethodImpl(MethodImplOptions.InternalCall)] [return: MarshalAs(UnmanagedType.Struct)] get; [MethodImpl(MethodImplOptions.InternalCall)] [param: MarshalAs(UnmanagedType.Struct)] set; }
+
+        [DispId(52)]
+        public virtual extern int FilledQuantity { [MethodImpl(MethodImplOptions.InternalCall)] get; }
     }
     
     /// <summary>

@@ -160,6 +160,12 @@ namespace QUAREVIA {
         /// </summary>
         [DispId(0)]
         object this[[In()] [MarshalAs(UnmanagedType.BStr)] string item_key] { [MethodImpl(MethodImplOptions.InternalCall)] [return: MarshalAs(UnmanagedType.Struct)] get; [MethodImpl(MethodImplOptions.InternalCall)] [param: MarshalAs(UnmanagedType.Struct)] set; }
+
+        /// <summary>
+        /// The part of Quantity filled so far.
+        /// </summary>
+        [DispId(52)]
+        int FilledQuantity { [MethodImpl(MethodImplOptions.InternalCall)] get; }
     }
     
     /// <summary>

@@ -46,11 +46,13 @@ Public Class CELEventTests
             Dim changes As New List(Of String)
             AddHandler program.WorkingOrders.AlgorithmicOrdersChanged, Sub(sender, changeType, ids, message) changes.Add(changeType.ToString() & " " & ids)
 
-            ' Another order type's child, a child of no working order, and a child of order 0001.
+            ' Another order type's child, a child of instance 2's order 0001, a child of no
+            ' working order, and a child of order 0001.
             Dim foreign As QUAREVIA.QUAREVIAOrder = PlaceChild(program, "XYZ00010001"), _
+                otherInstance As QUAREVIA.QUAREVIAOrder = PlaceChild(program, "ICBG200010001"), _
                 orphan As QUAREVIA.QUAREVIAOrder = PlaceChild(program, "ICBG00020001"), _
                 child As QUAREVIA.QUAREVIAOrder = PlaceChild(program, "ICBG00010001")
-            program.Send("cancel " & foreign.UEName, "cancel " & orphan.UEName)
+            program.Send("cancel " & foreign.UEName, "cancel " & otherInstance.UEName, "cancel " & orphan.UEName)
             Assert.True(program.WaitForOutput(orphan.UEName & " account=101 instrument=EP side=Buy type=Limit qty=2 limit=100 stop=- filled=0 status=Canceled"))
             program.Settle()
             Assert.Equal({"aoctUpdated 0001"}, changes)
@@ -93,6 +95,22 @@ Public Class CELEventTests
             program.Send("cancelall instrument=EP")
             Assert.True(program.WaitFor(Function() Stopped(program).Count = 3))
             Assert.Equal("0001", Stopped(program).Last())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ARejectedChildThatIsPartlyFilledEndsTheOrderWithItsUnfilledRest()
+        Using program As ProgramHarness = ProgramHarness.StartReady()
+            program.Send("quote EP 0.25 4999.75 5000 5000", "place 101 EP buy 3 limit 5000 IcebergSize=3")
+            Assert.True(program.WaitForOutput("OrderChanged Added #1 "))
+            Dim changes As New List(Of String)
+            AddHandler program.WorkingOrders.AlgorithmicOrdersChanged, Sub(sender, changeType, ids, message) changes.Add(changeType.ToString() & " " & ids)
+
+            ' 1 filled and 2 rejected: the order no longer works.
+            program.Send("fill 1 1 5000", "reject 1")
+            Assert.True(program.WaitForOutput("status=RejectGW"))
+            program.Settle()
+            Assert.Equal({"aoctUpdated 0001", "aoctRemoved 0001"}, changes)
         End Using
     End Sub
 

@@ -45,6 +45,8 @@ Public Class ConfigurationTests
     <Fact>
     Public Sub TheLogKeepsToTheLevelFileSizeAndFilesCountOfTheSettings()
         ProgramHarness.InstallShippedFiles()
+        ' A comment under the root element is no setting.
+        IO.File.WriteAllText(GetConfigFilePath(), IO.File.ReadAllText(GetConfigFilePath()).Replace("<appSettings>", "<!-- ICBG -->" & vbLf & "<appSettings>"))
         UpdateAppSettings("LogLevel", "Warning")
         UpdateAppSettings("LogFileSize", "1")
         UpdateAppSettings("LogFilesCount", "2")

@@ -49,20 +49,24 @@ Public Class ProgramTests
     <Fact>
     Public Sub ConfigurationManagerSavesLogLevelAndModeAndOffersARestart()
         Using program As ProgramHarness = ProgramHarness.Start()
+            ' Closing the window after an edit asks whether to save it.
             ClickMenu(program, "tsmiConfigurationManager")
             Dim manager As frmConfigurationManager = WaitForForm(Of frmConfigurationManager)()
+            manager.Invoke(Sub() GetStrongTypedControlByName(Of NumericUpDown)(manager, "nudLogFilesCount").Value = 20)
+            manager.BeginInvoke(New Action(AddressOf manager.Close))
+            AnswerYes(WaitForForm(Of Form)("frmConfigurationManager"))
+            AnswerNo(WaitForForm(Of Form)("Need to restart"))
+            Assert.True(program.WaitFor(Function() GetAppSettings()("LogFilesCount").Value = "20"))
+
+            ClickMenu(program, "tsmiConfigurationManager")
+            manager = WaitForForm(Of frmConfigurationManager)()
             manager.Invoke(Sub()
                                GetStrongTypedControlByName(Of ComboBox)(manager, "cmbLogLevel").SelectedItem = "Warning"
                                GetStrongTypedControlByName(Of ComboBox)(manager, "cmbMode").SelectedIndex = 2
                            End Sub)
             Answer(manager, "btnSave")
-            ' Mono reports the save's close as the user's, so the manager may ask to save first.
-            Dim box As Form = WaitForForm(Of Form)("Need to restart", "frmConfigurationManager")
-            If (box.Text <> "Need to restart") Then
-                AnswerNo(box)
-                box = WaitForForm(Of Form)("Need to restart")
-            End If
-            AnswerNo(box)
+            ' Mono reports the save's close as the user's, yet nothing is left to ask about.
+            AnswerNo(WaitForForm(Of Form)("Need to restart"))
 
             Assert.True(program.WaitFor(Function() GetAppSettings()("AOMode").Value = "2"))
             Assert.Equal("Warning", GetAppSettings()("LogLevel").Value)
@@ -164,9 +168,13 @@ Public Class ProgramTests
 
 #Region " Helpers "
 
-    ''' <summary>Clicks a tray menu item; the click runs after this returns, so a dialog that it opens can be answered.</summary>
+    ''' <summary>
+    ''' Clicks a tray menu item once a dialog that it opened before has given it back; the click
+    ''' runs after this returns, so a dialog that it opens can be answered.
+    ''' </summary>
     Private Shared Sub ClickMenu(ByVal program As ProgramHarness, ByVal itemName As String)
         Dim item As ToolStripMenuItem = DirectCast(GetType(frmMainForm).GetProperty(itemName, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(program.MainForm), ToolStripMenuItem)
+        Assert.True(program.WaitFor(Function() item.Enabled))
         program.MainForm.BeginInvoke(New Action(AddressOf item.PerformClick))
     End Sub
 
@@ -203,6 +211,10 @@ Public Class ProgramTests
     ''' <summary>Answers a message box with No.</summary>
     Private Shared Sub AnswerNo(ByVal box As Form)
         box.BeginInvoke(New Action(AddressOf box.Controls.OfType(Of Button).First(Function(b) b.Text = "No").PerformClick))
+    End Sub
+
+    Private Shared Sub AnswerYes(ByVal box As Form)
+        box.BeginInvoke(New Action(AddressOf box.Controls.OfType(Of Button).First(Function(b) b.Text = "Yes").PerformClick))
     End Sub
 
 #End Region
