@@ -23,10 +23,11 @@ Public Class dlgProfileManager
     Private Sub dlgProfielManager_FormClosing(ByVal sender As Object, _
                                              ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Try
-            ' Cancel and Escape give DialogResult.No, so nothing is written back. Only the OK button
-            ' goes on (its close reason is None under .NET and UserClosing under Mono).
+            ' Cancel and Escape give DialogResult.No, so nothing is written back. The OK button
+            ' goes on (its close reason is None under .NET and UserClosing under Mono), and so
+            ' does the user's own close, which asks below whether to save.
             If (DialogResult.No = Me.DialogResult) OrElse _
-               (DialogResult.OK <> Me.DialogResult) Then
+               (DialogResult.OK <> Me.DialogResult AndAlso CloseReason.UserClosing <> e.CloseReason) Then
                 Exit Sub
             End If
             If m_CustomProperties.Instance <> nudInstance.Value Then
@@ -127,7 +128,7 @@ Public Class dlgProfileManager
             If m_HasChanges AndAlso _
                (CloseReason.UserClosing = e.CloseReason) AndAlso _
                (Not e.Cancel) AndAlso _
-               (Windows.Forms.DialogResult.Cancel = Me.DialogResult) Then
+               (Windows.Forms.DialogResult.OK <> Me.DialogResult) Then
                 Me.DialogResult = _
                     MessageBox.Show("Do you want to save properties before closing?" _
                                     , Me.Name, MessageBoxButtons.YesNo, MessageBoxIcon.Question)

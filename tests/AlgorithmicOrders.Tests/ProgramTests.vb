@@ -93,6 +93,16 @@ Public Class ProgramTests
             Dim saved As AlgorithmicOrderProperties = Deserialize(Of AlgorithmicOrderProperties)(GetXMLFileName(ProgramHarness.ProductName, 2), GetXSDFileName())
             Assert.Equal(2, CInt(saved.Instance))
             Assert.Equal("250", saved.AlgoOrderProperty(0).DefValue)
+
+            ' Closing the window after an edit asks whether to save it.
+            ClickMenu(program, "tsmiProfileManager")
+            manager = WaitForForm(Of dlgProfileManager)()
+            manager.Invoke(Sub() GetStrongTypedControlByName(Of NumericUpDown)(manager, "nudIcebergMaxQuantity").Value = 300)
+            manager.BeginInvoke(New Action(AddressOf manager.Close))
+            AnswerYes(WaitForForm(Of Form)("dlgProfileManager"))
+            AnswerNo(WaitForForm(Of Form)("Need to restart"))
+            saved = Deserialize(Of AlgorithmicOrderProperties)(GetXMLFileName(ProgramHarness.ProductName, 2), GetXSDFileName())
+            Assert.Equal("300", saved.AlgoOrderProperty(0).DefValue)
         End Using
     End Sub
 
