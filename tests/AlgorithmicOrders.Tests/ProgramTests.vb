@@ -103,6 +103,9 @@ Public Class ProgramTests
             AnswerNo(WaitForForm(Of Form)("Need to restart"))
             saved = Deserialize(Of AlgorithmicOrderProperties)(GetXMLFileName(ProgramHarness.ProductName, 2), GetXSDFileName())
             Assert.Equal("300", saved.AlgoOrderProperty(0).DefValue)
+            ' The main form keeps its Profile Manager for good; disposed, it no longer owns the
+            ' question's box when Mono finalizes that box as the test run ends.
+            program.Invoke(Sub() manager.Dispose())
         End Using
     End Sub
 
