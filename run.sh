@@ -6,11 +6,11 @@
 set -euo pipefail
 cd "$(dirname "$0")"
 
-bin=002_AlgorithmicOrders/src/bin/Debug/net48
+bin=src/AlgorithmicOrders/bin/Debug/net48
 exe=$bin/AlgoOrder-ICBG.exe
 standin=stubs/CELStandIn/bin/Debug/net48/CELStandIn.dll
 
-if [ ! -f "$exe" ] || [ ! -f "$standin" ] || [ -n "$(find 001_DaldaRel 002_AlgorithmicOrders 003_QUAREVIA stubs \
+if [ ! -f "$exe" ] || [ ! -f "$standin" ] || [ -n "$(find src stubs \
      -type f -newer "$exe" -not -path '*/bin/*' -not -path '*/obj/*' -print -quit)" ]; then
   dotnet build AlgorithmicOrders.slnx -nologo -v q >&2
 fi
