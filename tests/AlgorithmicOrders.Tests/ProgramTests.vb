@@ -136,7 +136,10 @@ Public Class ProgramTests
             Assert.True(program.WaitForLog("id='0001'"))
 
             ClickMenu(program, "tsmiClose")
-            Answer(WaitForForm(Of dlgConfirmClose)(), "btnNo")
+            Dim asked As dlgConfirmClose = WaitForForm(Of dlgConfirmClose)()
+            Answer(asked, "btnNo")
+            ' The next Close must not come while the first question's modal loop still runs.
+            Assert.True(program.WaitFor(Function() Not asked.Modal))
             program.Settle()
             Assert.False(program.MainForm.IsDisposed)
 
