@@ -38,7 +38,7 @@ Public Class dlgProfileManager
             ' properties. That setting is written here, before any save decision.
             Dim cmbMode As Integer = modAlgorithmicOrderHelper.GetAoModeSetting
             If cmbIcebergMode.SelectedIndex <> cmbMode Then
-                modAlgorithmicOrderHelper.UpdateAppSettings("AOMode", CStr(cmbIcebergMode.SelectedIndex))
+                modAlgorithmicOrderHelper.UpdateAppSettings(CONFIG_AO_MODE, CStr(cmbIcebergMode.SelectedIndex))
                 m_HasChanges = True
             End If
 
@@ -169,7 +169,7 @@ Public Class dlgProfileManager
             ' Percent mode caps the value at 100, otherwise at 99999. NumericUpDown clamps the
             ' current value to the new maximum, so checking the box with 250 entered leaves 100.
             nudIcebergSize.Maximum = _
-                modAlgorithmicOrderHelper.TypedIIf(Of Decimal)(cbPercent_Size.Checked, 100, 99999)
+                modAlgorithmicOrderHelper.TypedIIf(Of Decimal)(cbPercent_Size.Checked, MAX_SIZE_PERCENT, MAX_SIZE_CONTRACTS)
         Catch ex As Exception
             frmMain.ProcessMessage(ex.Message, eLogLevel.llError, eMessageAccessibilityLevel.malAll, 100)
         End Try
@@ -178,7 +178,7 @@ Public Class dlgProfileManager
     Private Sub cbPercent_MinSize_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbPercent_MinSize.CheckedChanged
         Try
             nudIcebergMinSize.Maximum = _
-                modAlgorithmicOrderHelper.TypedIIf(Of Decimal)(cbPercent_MinSize.Checked, 100, 99999)
+                modAlgorithmicOrderHelper.TypedIIf(Of Decimal)(cbPercent_MinSize.Checked, MAX_SIZE_PERCENT, MAX_SIZE_CONTRACTS)
         Catch ex As Exception
             frmMain.ProcessMessage(ex.Message, eLogLevel.llError, eMessageAccessibilityLevel.malAll, 100)
         End Try
@@ -197,7 +197,7 @@ Public Class dlgProfileManager
     Private Sub cbPercent_MaxSize_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbPercent_MaxSize.CheckedChanged
         Try
             nudIcebergMaxSize.Maximum = _
-                modAlgorithmicOrderHelper.TypedIIf(Of Decimal)(cbPercent_MaxSize.Checked, 100, 99999)
+                modAlgorithmicOrderHelper.TypedIIf(Of Decimal)(cbPercent_MaxSize.Checked, MAX_SIZE_PERCENT, MAX_SIZE_CONTRACTS)
         Catch ex As Exception
             frmMain.ProcessMessage(ex.Message, eLogLevel.llError, eMessageAccessibilityLevel.malAll, 100)
         End Try
@@ -216,8 +216,8 @@ Public Class dlgProfileManager
             With nudInstance
                 ' Short name plus instance digits may use at most four characters. A short name of
                 ' length 2 allows instances up to 10^2 - 1 = 99.
-                .Enabled = (m_AOShortName.Length + CStr(m_CustomProperties.Instance).Length) <= 4
-                .Maximum = CDec(Math.Pow(10, 4 - m_AOShortName.Length) - 1)
+                .Enabled = (m_AOShortName.Length + CStr(m_CustomProperties.Instance).Length) <= AO_ABBREVIATION_MAX_LENGTH
+                .Maximum = CDec(Math.Pow(10, AO_ABBREVIATION_MAX_LENGTH - m_AOShortName.Length) - 1)
                 .Value = CDec(m_CustomProperties.Instance)
             End With
 
@@ -226,7 +226,7 @@ Public Class dlgProfileManager
             With Me.cmbIcebergMode
                 .Items.Clear()
                 For Each strIceberg As String In System.Enum.GetNames(GetType(ICBG_AlgorithmicOrder.eIcebergType))
-                    .Items.Add(strIceberg.Replace("_", Space(1)))
+                    .Items.Add(strIceberg.Replace(UNDERSCORE, Space(1)))
                 Next
                 ' Setting the index raises SelectedIndexChanged, which enables the panels. The
                 ' Enabled checks below depend on this happening first.

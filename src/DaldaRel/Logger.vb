@@ -49,12 +49,12 @@ Public NotInheritable Class Logger
 
     Public Sub New(logLevel As eLogLevel, maxSize As UInteger, maxCount As UInteger)
         ' The time-derived suffix gives each instance its own set of file names.
-        m_Name = "QUAREVIAAlgoOrder" + Math.Abs(DateTime.Now.Ticks.GetHashCode()).ToString()
+        m_Name = LOG_FILE_PREFIX + Math.Abs(DateTime.Now.Ticks.GetHashCode()).ToString()
         m_Level = logLevel
         m_FolderPath = getLogFolderPath()
         ' maxSize is given in kilobytes. Example: 1024 becomes 1,048,576 bytes. Values that would
         ' exceed UInteger.MaxValue after multiplying are capped at UInteger.MaxValue.
-        m_MaxSize = If(UInteger.MaxValue / 1024 > maxSize, maxSize * 1024UI, UInteger.MaxValue)
+        m_MaxSize = If(UInteger.MaxValue / MULTIPLIER_UNIT > maxSize, maxSize * MULTIPLIER_UNIT, UInteger.MaxValue)
         m_MaxCount = maxCount
     End Sub
 
@@ -65,7 +65,7 @@ Public NotInheritable Class Logger
         Try
             ' The pattern matches only rotated files, the ones with "[n]" in the name. The current
             ' file is never deleted here.
-            For Each fileName As String In Directory.GetFiles(m_FolderPath, String.Format("{0}[{1}]{2}", m_Name + "*", "*"c, ".log"))
+            For Each fileName As String In Directory.GetFiles(m_FolderPath, String.Format(LOG_OLD_FILE_NAME_FORMAT, m_Name + "*", ASTERIX_CHAR, LOG_FILE_EXTENSION))
                 File.Delete(fileName)
             Next
         Catch
@@ -124,7 +124,7 @@ Public NotInheritable Class Logger
                 createWriter()
             End If
             With m_CurrentStreamWriter
-                .WriteLine("{0} {1}" + ControlChars.Tab + "-" + ControlChars.Tab + "{2}", DateTime.Now.ToString(ENTRY_DATE_TIME_FORMAT), logLevel.ToString().Substring(2), message)
+                .WriteLine(LOG_FORMAT, DateTime.Now.ToString(ENTRY_DATE_TIME_FORMAT), logLevel.ToString().Substring(2), message)
                 ' Flushed after every entry, since AutoFlush is off.
                 .Flush()
             End With
@@ -147,7 +147,7 @@ Public NotInheritable Class Logger
                 End If
                 ' Mod Integer.MaxValue keeps the index parseable by Integer.TryParse in
                 ' clearOldFiles.
-                builder.AppendFormat("{0}[{1}]{2}", Path.GetFileNameWithoutExtension(m_CurrentFilePath), m_Counter Mod Integer.MaxValue, ".log")
+                builder.AppendFormat(LOG_OLD_FILE_NAME_FORMAT, Path.GetFileNameWithoutExtension(m_CurrentFilePath), m_Counter Mod Integer.MaxValue, LOG_FILE_EXTENSION)
                 Dim newFilePath As String = Path.Combine(Path.GetDirectoryName(m_CurrentFilePath), builder.ToString())
 
                 If m_CurrentStreamWriter IsNot Nothing Then
@@ -179,10 +179,10 @@ Public NotInheritable Class Logger
         Try
 
             Dim builder As New StringBuilder()
-            builder.AppendFormat("{0}[{1}]{2}", m_Name + "*", "*"c, ".log")
+            builder.AppendFormat(LOG_OLD_FILE_NAME_FORMAT, m_Name + "*", ASTERIX_CHAR, LOG_FILE_EXTENSION)
 
             For Each fileName As String In Directory.GetFiles(m_FolderPath, builder.ToString())
-                Dim foundedStr As String = fileName.Substring(fileName.LastIndexOf("["c) + 1, fileName.LastIndexOf("]"c) - fileName.LastIndexOf("["c) - 1)
+                Dim foundedStr As String = fileName.Substring(fileName.LastIndexOf(OPEN_BRACKET) + 1, fileName.LastIndexOf(CLOSE_BRACKET) - fileName.LastIndexOf(OPEN_BRACKET) - 1)
                 Dim counter As Integer = Integer.MinValue
                 ' Keeps the newest m_MaxCount rotated files. Example: with counter 7 and max 5,
                 ' indexes 2 and below are deleted.
@@ -195,7 +195,7 @@ Public NotInheritable Class Logger
     End Sub
 
     Private Function getFileName() As String
-        Return m_Name + DateTime.Now.ToString(FILE_DATE_TIME_FORMAT) + ".log"
+        Return m_Name + DateTime.Now.ToString(FILE_DATE_TIME_FORMAT) + LOG_FILE_EXTENSION
     End Function
 
     Private Function getLogFolderPath(Optional logLocal As Boolean = False) As String
@@ -203,16 +203,16 @@ Public NotInheritable Class Logger
         If logLocal Then
             Try
 
-                Dim curProductGUID As String = getQUAREVIARegistryKeyAsString("Setup\", "LastProductRegistered", Nothing)
-                Dim curProductName As String = getQUAREVIARegistryKeyAsString("GUIDs\", curProductGUID, Nothing).ToLower()
+                Dim curProductGUID As String = getQUAREVIARegistryKeyAsString(REGISTRY_PATH_PART_SETUP, REGISTRY_KEY_NAME_LAST_PRODUCT_REGISTERED, Nothing)
+                Dim curProductName As String = getQUAREVIARegistryKeyAsString(REGISTRY_PATH_PART_GUIDS, curProductGUID, Nothing).ToLower()
 
                 ' Removes volume separators and turns spaces and directory separators into
                 ' underscores so the name fits in a registry path.
                 curProductName = curProductName.Replace(CStr(Path.VolumeSeparatorChar), Nothing)
-                curProductName = curProductName.Replace(Space(1), "_"c)
-                curProductName = curProductName.Replace(Path.DirectorySeparatorChar, "_"c)
+                curProductName = curProductName.Replace(Space(1), UNDERSCORE)
+                curProductName = curProductName.Replace(Path.DirectorySeparatorChar, UNDERSCORE)
                 ' Looks up the value named "log".
-                Dim tempActivityFolderPath As String = getQUAREVIARegistryKeyAsString("Paths\" + curProductName, ".log".TrimStart("."c), Nothing)
+                Dim tempActivityFolderPath As String = getQUAREVIARegistryKeyAsString(REGISTRY_PATH_PART_PATHS + curProductName, LOG_FILE_EXTENSION.TrimStart(DOT), Nothing)
 
                 ' Only a rooted, non-blank path is accepted. Otherwise the Logs folder under the
                 ' algo order folder is used.
@@ -223,17 +223,17 @@ Public NotInheritable Class Logger
             End Try
         End If
 
-        Return Path.Combine(modAlgorithmicOrderHelper.GetAlgoOrderFolderPath(), "Logs")
+        Return Path.Combine(modAlgorithmicOrderHelper.GetAlgoOrderFolderPath(), LOGS_FOLDER_NAME)
     End Function
 
     Private Function getQUAREVIARegistryKeyAsString(folderName As String, keyName As String, Optional defaultValue As Object = Nothing) As String
 
-        Dim path As String = "HKEY_LOCAL_MACHINE" + "\" + "SOFTWARE" + "\"
+        Dim path As String = REGISTRY_PATH_HKLM_SOFTWARE
         If Environment.Is64BitOperatingSystem Then
             ' On 64-bit Windows the 32-bit registry view is read through WOW6432Node.
-            path = path + "WOW6432Node" + "\"
+            path = path + REGISTRY_PATH_PART_64X
         End If
-        path = path + "QUAREVIA" + "\" + folderName
+        path = path + REGISTRY_PATH_PART_QUAREVIA + folderName
 
         ' ToString throws when the value is missing and the default is Nothing. getLogFolderPath
         ' catches this and falls back.

@@ -522,14 +522,14 @@ Public MustInherit Class QUAREVIAAlgorithmicOrder
 
         ' "N/A" when the instrument can't be found or no stop price is known.
         If (quareviaInstrument Is Nothing OrElse Not Me.m_AlgoOrderCurrentStopPrice.HasValue) Then
-            Return "N/A"
+            Return N_A
         End If
 
         Dim num As Double = Me.m_AlgoOrderCurrentStopPrice.Value
         Dim type = Me.GetInitialOrderType()
         ' Only stop and stop-limit orders show a stop price.
         If (type <> QUAREVIA.eOrderType.otStop AndAlso type <> QUAREVIA.eOrderType.otStopLimit) Then
-            Return "N/A"
+            Return N_A
         End If
         ' Formatting is left to the instrument so the price appears in its own display format.
         Return quareviaInstrument.ToDisplayPrice(CDbl(num))
@@ -540,13 +540,13 @@ Public MustInherit Class QUAREVIAAlgorithmicOrder
 
         ' "N/A" when the instrument can't be found or no limit price is known.
         If quareviaInstrument Is Nothing OrElse Not Me.m_AlgoOrderCurrentLimitOrStopLimitPrice.HasValue Then
-            Return "N/A"
+            Return N_A
         End If
         Dim num As Double = Me.m_AlgoOrderCurrentLimitOrStopLimitPrice.Value
         Dim type = Me.GetInitialOrderType()
         ' Only limit and stop-limit orders show a limit price.
         If type <> QUAREVIA.eOrderType.otLimit AndAlso type <> QUAREVIA.eOrderType.otStopLimit Then
-            Return "N/A"
+            Return N_A
         End If
         Return quareviaInstrument.ToDisplayPrice(CDbl(num))
     End Function

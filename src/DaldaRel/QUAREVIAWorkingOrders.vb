@@ -287,14 +287,14 @@ Public MustInherit Class QUAREVIAWorkingOrders
                                             ByVal quarevia_fill As QUAREVIA.QUAREVIAFill, _
                                             ByVal quarevia_error As QUAREVIA.QUAREVIAError) Handles m_CEL.OrderChanged
         Try
-            Dim index As Integer = quarevia_order.UEName.IndexOf("-"c)
+            Dim index As Integer = quarevia_order.UEName.IndexOf(AO_UENAME_SEPARATOR)
             If (index < 1) Then Return
 
             Dim ue_prefix As String = quarevia_order.UEName.Substring(0, index)
 
-            Dim prefix_length As Integer = m_AO_UENamePrefix.Length, co_length As Integer = "CO".Length
+            Dim prefix_length As Integer = m_AO_UENamePrefix.Length, co_length As Integer = ALGO_ORDER_UENAME_PREFIX.Length
 
-            If (ue_prefix.Substring(0, co_length) <> "CO" OrElse _
+            If (ue_prefix.Substring(0, co_length) <> ALGO_ORDER_UENAME_PREFIX OrElse _
                 ue_prefix.Substring(co_length, prefix_length) <> m_AO_UENamePrefix) Then Return
 
             Dim modeIndexLength As Integer = 4, algoOrderIDLength As Integer = 4
@@ -352,7 +352,7 @@ Public MustInherit Class QUAREVIAWorkingOrders
                         ' A canceled status without the "OrderCanceledFromAO" item means the
                         ' order was canceled outside this algo order, so the whole algo order
                         ' is canceled.
-                        If ((quarevia_order.GWStatus = eOrderStatus.osCanceled) AndAlso (quarevia_order.Item("OrderCanceledFromAO") Is Nothing)) Then Cancel(algo_order.ID)
+                        If ((quarevia_order.GWStatus = eOrderStatus.osCanceled) AndAlso (quarevia_order.Item(QUAREVIAAlgorithmicOrder.ORDER_CANCELED_FROM_AO_KEY) Is Nothing)) Then Cancel(algo_order.ID)
 
                         ' Order changes are forwarded only when the custom properties set
                         ' UsesOrder.
@@ -718,8 +718,8 @@ Public MustInherit Class QUAREVIAWorkingOrders
     Private Sub InitializeCustomProperties()
         ' The search pattern is "<product name> CustomProperties*.xml". For example, product
         ' "MyAO" matches "MyAO CustomProperties2.xml".
-        Dim folder As New IO.DirectoryInfo(IO.Path.Combine(GetAlgoOrderFolderPath, "CustomProperties")), _
-            search_pattern As String = String.Format("{0} {1}{2}{3}", m_AO_ProductName, "CustomProperties", "*"c, ".xml"), _
+        Dim folder As New IO.DirectoryInfo(IO.Path.Combine(GetAlgoOrderFolderPath, CUSTOM_PROPERTIES_FILE_NAME)), _
+            search_pattern As String = String.Format("{0} {1}{2}{3}", m_AO_ProductName, CUSTOM_PROPERTIES_FILE_NAME, ASTERIX_CHAR, XML_EXTENSION), _
             files_found As IO.FileInfo() = folder.GetFiles(search_pattern), xml_filename As String = Nothing
 
         If (files_found.Length > 1) Then
@@ -729,12 +729,12 @@ Public MustInherit Class QUAREVIAWorkingOrders
                 Dim t As String = Nothing
 
                 ' Choosing "default" passes Nothing as the instance name.
-                If (config_choice.cmbInstances.Text <> "default") Then t = config_choice.cmbInstances.Text
+                If (config_choice.cmbInstances.Text <> DEF_PROFILE_NAME) Then t = config_choice.cmbInstances.Text
 
                 xml_filename = GetXMLFileName(m_AO_ProductName, t)
             End If
         ElseIf (files_found.Length = 1) Then
-            xml_filename = IO.Path.Combine(GetAlgoOrderFolderPath, "CustomProperties", files_found(0).Name)
+            xml_filename = IO.Path.Combine(GetAlgoOrderFolderPath, CUSTOM_PROPERTIES_FILE_NAME, files_found(0).Name)
         End If
 
         ' Thrown when no file is found or the selection dialog is not confirmed with OK.
@@ -798,7 +798,7 @@ Public MustInherit Class QUAREVIAWorkingOrders
                 guid &= hexNumber.ToUpper
             Next
 
-            Return New Guid(guid).ToString("B").ToUpper
+            Return New Guid(guid).ToString(AO_GUID_FORMAT).ToUpper
         Catch
         End Try
 
@@ -874,7 +874,7 @@ Public MustInherit Class QUAREVIAWorkingOrders
                     ' The unit names the default item, and its position becomes the default
                     ' index, or -1 if it is absent. For example, "A;B" with unit "B" gives
                     ' index 1.
-                    Dim items() As String = aodDefaultValue.ToString().Split(";"c)
+                    Dim items() As String = aodDefaultValue.ToString().Split(AO_LIST_DELIMITER)
 
                     For Each item As String In items
                         .AddValue(item)
@@ -895,7 +895,7 @@ Public MustInherit Class QUAREVIAWorkingOrders
     Private Sub RegisterAlgorithmicOrder()
         RaiseEvent ShowMessage(Me, New MessagingEventArgs(String.Format("Registering {0}{1}...", _
                                                                         m_AOLongName, _
-                                                                        " Algorithmic Order ".TrimEnd.ToLower), _
+                                                                        ALGO_ORDER.TrimEnd.ToLower), _
                                                           eLogLevel.llInfo, eMessageAccessibilityLevel.malAll))
 
         Dim visible_custom_props_counter As Byte = 0, algo_order_definitions As QUAREVIA.QUAREVIAAlgorithmicOrderDefinitions = m_CEL.CreateAlgorithmicOrderDefinitions
@@ -904,7 +904,7 @@ Public MustInherit Class QUAREVIAWorkingOrders
             With prop
                 ' Mode is a ";"-separated list of mode numbers. For example, "0;2" makes the
                 ' property visible in modes 0 and 2.
-                If (.Mode.Split(";"c).Contains(CStr(m_AO_Mode))) Then
+                If (.Mode.Split(AO_LIST_DELIMITER).Contains(CStr(m_AO_Mode))) Then
                     AddAlgorithmicOrderDefinition( _
                         algo_order_definitions, _
                         .Name & Space(.Spaces), _
@@ -935,7 +935,7 @@ Public MustInherit Class QUAREVIAWorkingOrders
             m_AO_GUID, _
             m_AOLongName & instance, _
             m_AOShortName & Trim(instance), _
-            m_AOLongName & " Algorithmic Order ".TrimEnd.ToLower, _
+            m_AOLongName & ALGO_ORDER.TrimEnd.ToLower, _
             algo_order_definitions, _
             1)
 
@@ -945,7 +945,7 @@ Public MustInherit Class QUAREVIAWorkingOrders
     Private Sub UnRegisterAlgorithmicOrder()
         RaiseEvent ShowMessage(Me, New MessagingEventArgs(String.Format("Unregistering {0}{1}...", _
                                                                         m_AOLongName, _
-                                                                        " Algorithmic Order ".TrimEnd.ToLower), _
+                                                                        ALGO_ORDER.TrimEnd.ToLower), _
                                                           eLogLevel.llInfo, eMessageAccessibilityLevel.malAll))
 
         m_CEL.UnregisterAlgorithmicOrder(m_AO_GUID)
@@ -1009,7 +1009,7 @@ Public MustInherit Class QUAREVIAWorkingOrders
                 algoOrderProperty = m_CustomProperties.AlgoOrderProperty(i)
 
                 With algoOrderProperty
-                    If (.Mode.Split(";"c).Contains(CStr(m_AO_Mode))) Then
+                    If (.Mode.Split(AO_LIST_DELIMITER).Contains(CStr(m_AO_Mode))) Then
                         ' Names are trimmed because RegisterAlgorithmicOrder pads each name
                         ' with .Spaces blanks before registering it.
                         If (Trim(m_AOProperties.Item(counter).Name) <> Trim(.Name)) Then
@@ -1162,7 +1162,7 @@ Public MustInherit Class QUAREVIAWorkingOrders
         If (toRemoveOrdersIDs IsNot Nothing AndAlso toRemoveOrdersIDs.Count >= 1) Then
             ' Listeners get a single event whose IDs are joined by ";", for example
             ' "0003;0007". It fires before any entry is removed.
-            RaiseEvent AlgorithmicOrdersChanged(Me, eAlgorithmicOrderChangeType.aoctRemoved, String.Join(";", toRemoveOrdersIDs.ToArray()), Nothing)
+            RaiseEvent AlgorithmicOrdersChanged(Me, eAlgorithmicOrderChangeType.aoctRemoved, String.Join(AO_LIST_DELIMITER, toRemoveOrdersIDs.ToArray()), Nothing)
 
             For Each algoOrderID As String In toRemoveOrdersIDs
                 SafeRemoveAlgorithmicOrder(algoOrderID)

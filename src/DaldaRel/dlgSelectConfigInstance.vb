@@ -10,10 +10,10 @@ Public Class dlgSelectConfigInstance
             ' The folder and the names follow GetXMLFileName, so each listed instance maps back
             ' to its file.
             Dim folder As String = IO.Path.GetDirectoryName(GetXMLFileName(Application.ProductName)), _
-                prefix As String = String.Format("{0} {1}{2}", Application.ProductName, "CustomProperties", "_"c), _
+                prefix As String = String.Format("{0} {1}{2}", Application.ProductName, CUSTOM_PROPERTIES_FILE_NAME, UNDERSCORE), _
                 instances As New List(Of Integer)
 
-            For Each file_name As String In IO.Directory.GetFiles(folder, prefix & "*" & ".xml")
+            For Each file_name As String In IO.Directory.GetFiles(folder, prefix & ASTERIX_CHAR & XML_EXTENSION)
                 Dim instance As Integer
                 ' Only positive numbers name an instance; GetXMLFileName adds no suffix for others.
                 If Integer.TryParse(IO.Path.GetFileNameWithoutExtension(file_name).Substring(prefix.Length), instance) AndAlso _
@@ -23,7 +23,7 @@ Public Class dlgSelectConfigInstance
 
             With cmbInstances
                 .Items.Clear()
-                .Items.Add("default")
+                .Items.Add(DEF_PROFILE_NAME)
                 For Each instance As Integer In instances
                     .Items.Add(CStr(instance))
                 Next

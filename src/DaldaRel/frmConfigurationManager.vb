@@ -53,7 +53,7 @@ Public Class frmConfigurationManager
                     For Each _mode As String In .ModeNames
                         ' Only the display text changes, so item positions still match the mode
                         ' indexes.
-                        Me.cmbMode.Items.Add(_mode.Replace("_", Space(1)))
+                        Me.cmbMode.Items.Add(_mode.Replace(UNDERSCORE, Space(1)))
                     Next
                     Me.cmbMode.SelectedIndex = .AlgoOrderMode
                 End If

@@ -58,7 +58,7 @@ Partial Public Class frmMainForm
 
     Public Sub SetAppMode(ByVal mode As Byte)
         ' Stored as a decimal string, e.g. mode 3 becomes "3".
-        SetConfigurationString("AOMode", CStr(mode))
+        SetConfigurationString(CONFIG_AO_MODE, CStr(mode))
     End Sub
 
 
@@ -100,15 +100,15 @@ Partial Public Class frmMainForm
                         If (.HasChanges = True) Then
                             ' Names are compared case-sensitively, so a case-only rename is still
                             ' saved. The other keys ignore case.
-                            SetConfigurationString("AOLongName", .AlgoOrderLongName, False)
-                            SetConfigurationString("AOShortName", .AlgoOrderShortName, False)
+                            SetConfigurationString(CONFIG_AO_LONGNAME, .AlgoOrderLongName, False)
+                            SetConfigurationString(CONFIG_AO_SHORTNAME, .AlgoOrderShortName, False)
                             ' Every key is passed even if unchanged. SetConfigurationString skips
                             ' values that are equal.
-                            SetConfigurationString("AOMode", CStr(.AlgoOrderMode))
-                            SetConfigurationString("BalloonTipLevel", Logger.LogLevelToString(.BalloonTipLevel))
-                            SetConfigurationString("LogLevel", Logger.LogLevelToString(.LogLevel))
-                            SetConfigurationString("LogFileSize", CStr(.LogFileSize))
-                            SetConfigurationString("LogFilesCount", CStr(.LogFilesCount))
+                            SetConfigurationString(CONFIG_AO_MODE, CStr(.AlgoOrderMode))
+                            SetConfigurationString(CONFIG_BALLOON_TIP_LEVEL, Logger.LogLevelToString(.BalloonTipLevel))
+                            SetConfigurationString(CONFIG_LOG_LEVEL, Logger.LogLevelToString(.LogLevel))
+                            SetConfigurationString(CONFIG_LOG_FILE_SIZE, CStr(.LogFileSize))
+                            SetConfigurationString(CONFIG_LOG_FILES_COUNT, CStr(.LogFilesCount))
 
                             If (DialogResult.Yes = MessageBox.Show(String.Format("The current {0} was changed." & vbCrLf & "Do you want to restart the application to apply changes?", "configuration"), _
                                                                    "Need to restart", _
@@ -151,13 +151,13 @@ Partial Public Class frmMainForm
         Try
             ' A missing or unparsable setting makes CBool throw. The empty Catch then falls
             ' through to Return True, so the application closes without confirmation.
-            If CBool(GetConfigurationString("ShowCloseConfirmationDialog")) AndAlso _
+            If CBool(GetConfigurationString(CONFIG_SHOW_CLOSE_CONFIRM_DLG)) AndAlso _
                m_WorkingOrders.Count >= 1 Then
 
                 Dim answer As DialogResult = New dlgConfirmClose(m_ConfigurationParameters.AlgoOrderShortName, Application.ProductName).ShowDialog(Me)
                 If (DialogResult.OK = answer) Then
                     ' The OK button stands for a confirmation that the user doesn't want to display this dialog in the future
-                    SetConfigurationString("ShowCloseConfirmationDialog", Boolean.FalseString.ToLower)
+                    SetConfigurationString(CONFIG_SHOW_CLOSE_CONFIRM_DLG, Boolean.FalseString.ToLower)
                     Return True
 
                 ElseIf (DialogResult.Yes = answer) Then
@@ -223,7 +223,7 @@ Partial Public Class frmMainForm
                 ' The monitor is updated only once its handle exists. The IDs are separated by
                 ' semicolons, so "12;15" gives two updates.
                 If (m_Monitor IsNot Nothing) AndAlso (m_Monitor.IsHandleCreated) AndAlso (Not String.IsNullOrWhiteSpace(algoOrderIDs)) Then
-                    For Each id As String In algoOrderIDs.Split(";"c)
+                    For Each id As String In algoOrderIDs.Split(AO_LIST_DELIMITER)
                         m_Monitor.UpdateAlgorithmicOrder(id, changeType, False)
                     Next
                 End If
@@ -242,20 +242,20 @@ Partial Public Class frmMainForm
             niTrayIcon.Text = Application.ProductName
 
             ' Settings are passed as raw strings, and empty strings stand for missing keys.
-            m_ConfigurationParameters = New ConfigurationParameters(GetConfigurationString("AOShortName"),
-                                                                    GetConfigurationString("AOLongName"),
-                                                                    GetConfigurationString("AOMode"),
-                                                                    GetConfigurationString("BalloonTipLevel"),
-                                                                    GetConfigurationString("LogLevel"),
-                                                                    GetConfigurationString("LogFileSize"),
-                                                                    GetConfigurationString("LogFilesCount"),
-                                                                    GetConfigurationString("ShowCloseConfirmationDialog"),
+            m_ConfigurationParameters = New ConfigurationParameters(GetConfigurationString(CONFIG_AO_SHORTNAME),
+                                                                    GetConfigurationString(CONFIG_AO_LONGNAME),
+                                                                    GetConfigurationString(CONFIG_AO_MODE),
+                                                                    GetConfigurationString(CONFIG_BALLOON_TIP_LEVEL),
+                                                                    GetConfigurationString(CONFIG_LOG_LEVEL),
+                                                                    GetConfigurationString(CONFIG_LOG_FILE_SIZE),
+                                                                    GetConfigurationString(CONFIG_LOG_FILES_COUNT),
+                                                                    GetConfigurationString(CONFIG_SHOW_CLOSE_CONFIRM_DLG),
                                                                     m_AlgorithmicOrderModeEnum)
             With m_ConfigurationParameters
                 cmsTrayIcon.Text = .AlgoOrderShortName
 
                 ' Note: the title should take place between spaces
-                tsmiTitle.Text = " Algorithmic Order ".TrimStart + .AlgoOrderShortName
+                tsmiTitle.Text = ALGO_ORDER.TrimStart + .AlgoOrderShortName
 
                 ' The logger exists only from here on. Messages raised earlier cannot be logged.
                 m_Logger = New Logger(.LogLevel, .LogFileSize, .LogFilesCount)

@@ -141,8 +141,8 @@ Partial Public Class frmMonitor
 
         Dim account As QUAREVIA.QUAREVIAAccount = curAlgoOrder.GetAccountByGWID(curAlgoOrder.Parameters.GWAccountID)
         ' This text is shown when no account matches the order's gateway account ID.
-        Dim fcmID As String = "N/A"
-        Dim accountName As String = "N/A"
+        Dim fcmID As String = N_A
+        Dim accountName As String = N_A
 
         If (account IsNot Nothing) Then
             fcmID = account.FcmAccountID

@@ -207,56 +207,52 @@ Public Module modAlgorithmicOrderHelper
 
     Public Function IsPriceInTicks(ByVal curPriceStr As String) As Boolean
         ' No dot or comma means ticks, e.g. "12" is ticks and "1,25" is currency.
-        Return (Escape(curPriceStr).Replace(","c, "."c).IndexOf("."c) < 0)
+        Return (Escape(curPriceStr).Replace(COMMA, DOT).IndexOf(DOT) < 0)
     End Function
 
     Public Function IsContractsCountInPercent(ByVal curContractsCountStr As String) As Boolean
-        Return Escape(curContractsCountStr).EndsWith("%")
+        Return Escape(curContractsCountStr).EndsWith(PERCENT)
     End Function
 
     Public Function GetXMLFileName(ByVal appName As String, Optional ByVal instance As Object = Nothing) As String
         Dim instanceID As String = Nothing
         ' The suffix is added only for a positive instance, e.g. "App CustomProperties_2.xml".
         If (Not instance Is Nothing) AndAlso (Val(instance) > 0) Then
-            instanceID = "_" & CStr(instance)
+            instanceID = UNDERSCORE & CStr(instance)
         End If
 
-        Return Path.Combine(GetAlgoOrderFolderPath(), "CustomProperties", _
-                            String.Format("{0} {1}{2}{3}", appName, "CustomProperties", instanceID, ".xml"))
+        Return Path.Combine(GetAlgoOrderFolderPath(), CUSTOM_PROPERTIES_FILE_NAME, _
+                            String.Format("{0} {1}{2}{3}", appName, CUSTOM_PROPERTIES_FILE_NAME, instanceID, XML_EXTENSION))
     End Function
 
     Public Function GetXSDFileName() As String
-        Return Path.Combine(GetAlgoOrderFolderPath(), "CustomProperties", "CustomProperties.xsd")
+        Return Path.Combine(GetAlgoOrderFolderPath(), CUSTOM_PROPERTIES_FILE_NAME, CUSTOM_PROPERTIES_FILE_NAME & XSD_EXTENSION)
     End Function
 
     Public Function IsSyntheticStrategyExpression(ByVal instrumentName As String) As Boolean
-        ' At least five characters between the parentheses, e.g. "SPREAD(...)".
-        Const groupPattern As String = "\(.{5,}\)"
-        Const pattern As String = "^(AGGR|SPREAD)" & groupPattern & "$"
-
-        Return IsMatchRegEx(instrumentName, pattern)
+        Return IsMatchRegEx(instrumentName, SYNTHETIC_STRATEGY_PATTERN)
     End Function
 
     Public Function IsValidPriceExpression(ByVal propertyValue As String) As Boolean
         ' Comma is read as the decimal point and a leading minus is allowed, e.g. "-1,5"
         ' passes; no thousands separators.
-        Return IsMatchRegEx(Escape(propertyValue).Replace(","c, "."c), "^-?" & "\d+(\.\d+)?" & "$")
+        Return IsMatchRegEx(Escape(propertyValue).Replace(COMMA, DOT), PRICE_PATTERN)
     End Function
 
     Public Function IsValidContractExpression(ByVal propertyValue As String) As Boolean
         ' No sign or comma is accepted here; "12.5%" passes.
-        Return IsMatchRegEx(propertyValue, "^\d+(\.\d+)?%?$")
+        Return IsMatchRegEx(propertyValue, CONTRACT_PATTERN)
     End Function
 
     Public Function GetContractsCountString(ByVal contractsCount As UInteger, ByVal isInPercent As Boolean) As String
         ' Nothing appends no text, e.g. 25 and True give "25%".
-        Return contractsCount & TypedIIf(Of String)(isInPercent, "%", Nothing)
+        Return contractsCount & TypedIIf(Of String)(isInPercent, PERCENT, Nothing)
     End Function
 
     Public Function GetContractsCountString(ByVal ratio As Double, ByVal isInPercent As Boolean) As String
         ' The Double is formatted with the current culture, so the decimal separator may be a
         ' comma.
-        Return ratio & TypedIIf(Of String)(isInPercent, "%", Nothing)
+        Return ratio & TypedIIf(Of String)(isInPercent, PERCENT, Nothing)
     End Function
 
     Public Function GetAlgorithmicOrderNumberFormat() As String
@@ -268,11 +264,11 @@ Public Module modAlgorithmicOrderHelper
         ' Strips two extensions, e.g. "a.b.exe" becomes "a".
         Dim appName As String = IO.Path.GetFileNameWithoutExtension(IO.Path.GetFileNameWithoutExtension(AppDomain.CurrentDomain.FriendlyName))
         ' Throws when the name is shorter than the prefix.
-        Dim prefix As String = appName.Substring(0, "AlgoOrder".Length)
-        If useUnderscore AndAlso prefix = "AlgoOrder" Then
+        Dim prefix As String = appName.Substring(0, ALGO_ORDER_PREFIX.Length)
+        If useUnderscore AndAlso prefix = ALGO_ORDER_PREFIX Then
             ' The character right after the prefix is replaced by an underscore, e.g.
             ' "AlgoOrder-Twap" becomes "AlgoOrder_Twap".
-            appName = String.Format("{0}{1}{2}", prefix, "_"c, appName.Substring("AlgoOrder".Length + 1, appName.Length - "AlgoOrder".Length - 1))
+            appName = String.Format("{0}{1}{2}", prefix, UNDERSCORE, appName.Substring(ALGO_ORDER_PREFIX.Length + 1, appName.Length - ALGO_ORDER_PREFIX.Length - 1))
         End If
 
         Return appName
@@ -290,11 +286,11 @@ Public Module modAlgorithmicOrderHelper
     Public Function GetConfigFilePath() As String
         ' The config name uses the unmodified name and ends in ".exe.config", while the folder
         ' uses the underscored name.
-        Return IO.Path.Combine(GetAlgoOrderFolderPath(), String.Format("{0}{1}.config", GetAlgoOrderFriendlyName(False), ".exe"))
+        Return IO.Path.Combine(GetAlgoOrderFolderPath(), String.Format("{0}{1}.config", GetAlgoOrderFriendlyName(False), EXE_EXTENSION))
     End Function
 
     Public Function GetAoModeSetting() As Integer
-        Dim keyElement = GetAppSettings()("AOMode")
+        Dim keyElement = GetAppSettings()(CONFIG_AO_MODE)
 
         Dim aoMode As Integer = 0
         If Not keyElement Is Nothing Then
@@ -316,7 +312,7 @@ Public Module modAlgorithmicOrderHelper
         doc.Load(configFile)
 
         For Each el As XmlNode In doc.DocumentElement
-            If el.Name = "appSettings" Then
+            If el.Name = APP_SETTINGS_SECTION Then
                 For Each node As XmlNode In el.ChildNodes
                     If XmlNodeType.Element = node.NodeType AndAlso node.Name = "add" Then
                         ' Key and value are taken by attribute position, not name; an add element
@@ -341,7 +337,7 @@ Public Module modAlgorithmicOrderHelper
         doc.Load(configFile)
 
         For Each el As XmlNode In doc.DocumentElement
-            If el.Name = "appSettings" Then
+            If el.Name = APP_SETTINGS_SECTION Then
                 For Each node As XmlNode In el.ChildNodes
                     If XmlNodeType.Element = node.NodeType AndAlso node.Name = "add" Then
                         ' Only the first matching key is changed; an unknown key adds nothing,
@@ -425,7 +421,7 @@ Public Module modAlgorithmicOrderHelper
             .Encoding = Encoding.UTF8
             .Indent = True
             ' Three spaces here, while the file overload indents with tabs.
-            .IndentChars = StrDup(3, Space(1))
+            .IndentChars = StrDup(XML_INDENT, Space(1))
             .NewLineHandling = NewLineHandling.Replace
         End With
 
