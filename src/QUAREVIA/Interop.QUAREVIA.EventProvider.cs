@@ -73,7 +73,8 @@ namespace QUAREVIA {
         event _ICQGCELEvents_OnIdleEventHandler _ICQGCELEvents_Event.OnIdle { add { add_OnIdle(value); } remove { remove_OnIdle(value); } }
         event _ICQGCELEvents_CommodityInstrumentsResolvedEventHandler _ICQGCELEvents_Event.CommodityInstrumentsResolved { add { add_CommodityInstrumentsResolved(value); } remove { remove_CommodityInstrumentsResolved(value); } }
         
-        // add_/remove_ pairs for the events that the other part of this class lacks.
+        // add_/remove_ pairs of the order, strategy and algorithmic-order events; those of the
+        // other events are in Interop.QUAREVIA.EventProvider.DataEvents.cs.
         
         public void add_OrderChanged(QUAREVIA._ICQGCELEvents_OrderChangedEventHandler h) {
             QUAREVIA._ICQGCELEvents_SinkHelper sh;
