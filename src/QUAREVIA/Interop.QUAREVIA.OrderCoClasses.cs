@@ -30,8 +30,8 @@ namespace QUAREVIA
         public virtual extern IEnumerator GetEnumerator();
         
         /// <summary>
-        /// SpecialName marks this as the getter of an indexed property, so callers from C# reach it
-        /// through the interface's indexer rather than by this name.
+        /// SpecialName marks this as the getter of the indexed property ItemByIndex, which callers
+        /// call by this name.
         /// </summary>
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(2)]
@@ -63,8 +63,7 @@ namespace QUAREVIA
     public class QUAREVIAOrderChainClass : ICQGOrderChain, QUAREVIAOrderChain
     {
         /// <summary>
-        /// The order is passed as a COM interface pointer, so it must be an object obtained from
-        /// the component, not a managed implementation.
+        /// The order is passed as a COM interface pointer.
         /// </summary>
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(2)]
@@ -86,8 +85,7 @@ namespace QUAREVIA
         public virtual extern QUAREVIAOrderModify PrepareModify();
         
         /// <summary>
-        /// The modify object passed here is the one obtained from PrepareModify on an order, which
-        /// is the order of steps this pair of members implies.
+        /// The modify object passed here is the one obtained from PrepareModify on an order.
         /// </summary>
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(31)]

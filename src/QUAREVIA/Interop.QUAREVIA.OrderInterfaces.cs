@@ -11,7 +11,7 @@ namespace QUAREVIA {
     /// </summary>
     [ComImport()]
     [Guid("0D916E96-72C7-41D1-852A-1396B6031AFF")]
-    [TypeLibType(((short)(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable)))]
+    [TypeLibType(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable)]
     public interface ICQGManualFills : IEnumerable {
 
         /// <summary>
@@ -21,14 +21,12 @@ namespace QUAREVIA {
         /// </summary>
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(-4)]
-        [return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalType="System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, C" +
-            "ustomMarshalers, Version=4.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3" +
-            "a")]
+        [return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalType="System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, CustomMarshalers, Version=4.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a")]
         new IEnumerator GetEnumerator();
 
         /// <summary>
         /// SpecialName with the get_ prefix makes this the getter of an indexed property named
-        /// ItemByIndex. Renaming it breaks the property binding.
+        /// ItemByIndex, which callers call by this name.
         /// </summary>
         [MethodImpl(MethodImplOptions.InternalCall)]
         [SpecialName]
@@ -42,14 +40,12 @@ namespace QUAREVIA {
     /// </summary>
     [ComImport()]
     [Guid("416B7334-2625-49BD-8825-52945119A384")]
-    [TypeLibType(((short)(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable)))]
+    [TypeLibType(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable)]
     public interface ICQGManualFillsCollection : IEnumerable {
 
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(-4)]
-        [return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalType="System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, C" +
-            "ustomMarshalers, Version=4.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3" +
-            "a")]
+        [return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalType="System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, CustomMarshalers, Version=4.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a")]
         new IEnumerator GetEnumerator();
 
         [MethodImpl(MethodImplOptions.InternalCall)]
@@ -64,14 +60,12 @@ namespace QUAREVIA {
     /// </summary>
     [ComImport()]
     [Guid("17E30C78-4F87-4E3C-9653-9F44B07AAA69")]
-    [TypeLibType(((short)(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable)))]
+    [TypeLibType(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable)]
     public interface ICQGModifiedProperties : IEnumerable {
 
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(-4)]
-        [return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalType="System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, C" +
-            "ustomMarshalers, Version=4.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3" +
-            "a")]
+        [return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalType="System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, CustomMarshalers, Version=4.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a")]
         new IEnumerator GetEnumerator();
 
         [MethodImpl(MethodImplOptions.InternalCall)]
@@ -86,7 +80,7 @@ namespace QUAREVIA {
     /// </summary>
     [ComImport()]
     [Guid("22A4B3F8-AE16-44F0-9022-951FCB651615")]
-    [TypeLibType(((short)(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable)))]
+    [TypeLibType(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable)]
     public interface ICQGOrder {
 
         /// <summary>
@@ -126,7 +120,7 @@ namespace QUAREVIA {
         void SendCareOrderAck();
         
         /// <summary>
-        /// Kept only to hold vtable slot 45 in place. Removing it shifts every later slot.
+        /// Kept only to hold the slot of DispId 45 in place. Removing it shifts every later slot.
         /// </summary>
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(45)]
@@ -173,7 +167,7 @@ namespace QUAREVIA {
     /// </summary>
     [ComImport()]
     [Guid("7A55585B-9D0A-4A53-9CB6-FB7CEE5398CE")]
-    [TypeLibType(((short)(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable)))]
+    [TypeLibType(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable)]
     public interface ICQGOrderChain {
 
         /// <summary>
@@ -190,7 +184,7 @@ namespace QUAREVIA {
     /// </summary>
     [ComImport()]
     [Guid("A425114A-831F-4E92-83E7-7026B9456649")]
-    [TypeLibType(((short)(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable)))]
+    [TypeLibType(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable)]
     [DefaultMember("Properties")]
     public interface ICQGOrderConstructor {
 
@@ -209,14 +203,12 @@ namespace QUAREVIA {
     /// </summary>
     [ComImport()]
     [Guid("E6517C29-498D-4845-A4C4-5DD076250069")]
-    [TypeLibType(((short)(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable)))]
+    [TypeLibType(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable)]
     public interface ICQGOrderProperties : IEnumerable {
 
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(-4)]
-        [return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalType="System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, C" +
-            "ustomMarshalers, Version=4.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3" +
-            "a")]
+        [return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalType="System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, CustomMarshalers, Version=4.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a")]
         new IEnumerator GetEnumerator();
 
         /// <summary>
@@ -231,7 +223,7 @@ namespace QUAREVIA {
     /// </summary>
     [ComImport()]
     [Guid("8D1AE1AB-3AD1-45CF-9AA9-8BF73CEDA18A")]
-    [TypeLibType(((short)(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDispatchable)))]
+    [TypeLibType(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDispatchable)]
     public interface ICQGOrderStatistics {
 
         /// <summary>
@@ -250,14 +242,12 @@ namespace QUAREVIA {
     /// </summary>
     [ComImport()]
     [Guid("CE04FF2B-4819-4097-8C1B-D570B9EA7BDE")]
-    [TypeLibType(((short)(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable)))]
+    [TypeLibType(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable)]
     public interface ICQGOrders : IEnumerable {
 
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(-4)]
-        [return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalType="System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, C" +
-            "ustomMarshalers, Version=4.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3" +
-            "a")]
+        [return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalType="System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, CustomMarshalers, Version=4.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a")]
         new IEnumerator GetEnumerator();
 
         /// <summary>
@@ -330,7 +320,7 @@ namespace QUAREVIA {
     /// </summary>
     [ComImport()]
     [Guid("01828F6E-4FD8-4156-80F3-8212B71EF585")]
-    [TypeLibType(((short)(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable)))]
+    [TypeLibType(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable)]
     public interface ICQGOrdersQuery {
 
         /// <summary>
@@ -347,14 +337,12 @@ namespace QUAREVIA {
     /// </summary>
     [ComImport()]
     [Guid("EE80A9C4-5AD4-40D5-B414-B9B343A97BF3")]
-    [TypeLibType(((short)(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable)))]
+    [TypeLibType(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable)]
     public interface ICQGParameterDefinitions : IEnumerable {
 
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(-4)]
-        [return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalType="System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, C" +
-            "ustomMarshalers, Version=4.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3" +
-            "a")]
+        [return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalType="System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, CustomMarshalers, Version=4.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a")]
         new IEnumerator GetEnumerator();
   
         /// <summary>
@@ -372,14 +360,12 @@ namespace QUAREVIA {
     /// </summary>
     [ComImport()]
     [Guid("7F084615-EDC8-419B-8345-CFFE8A2D3F26")]
-    [TypeLibType(((short)(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable)))]
+    [TypeLibType(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable)]
     public interface ICQGPointAndFigureBars : IEnumerable {
 
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(-4)]
-        [return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalType="System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, C" +
-            "ustomMarshalers, Version=4.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3" +
-            "a")]
+        [return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalType="System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, CustomMarshalers, Version=4.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a")]
         new IEnumerator GetEnumerator();
 
         /// <summary>
@@ -407,14 +393,12 @@ namespace QUAREVIA {
     /// </summary>
     [ComImport()]
     [Guid("07FE7B48-4539-40CF-A8A8-0630018A4CC2")]
-    [TypeLibType(((short)(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable)))]
+    [TypeLibType(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable)]
     public interface ICQGPointAndFigureBarsCollection : IEnumerable {
 
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(-4)]
-        [return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalType="System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, C" +
-            "ustomMarshalers, Version=4.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3" +
-            "a")]
+        [return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalType="System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, CustomMarshalers, Version=4.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a")]
         new IEnumerator GetEnumerator();
 
         /// <summary>
@@ -432,17 +416,15 @@ namespace QUAREVIA {
     /// </summary>
     [ComImport()]
     [Guid("F73B036C-5C76-4768-913A-D7EBABADBE8D")]
-    [TypeLibType(((short)(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable)))]
+    [TypeLibType(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable)]
     public interface ICQGPositions : IEnumerable {
 
         /// <summary>
-        /// Same enumerator marshaler as the other collections. Only the string line breaks differ,
-        /// and the assembly-qualified name must stay intact.
+        /// Same enumerator marshaler as the other collections.
         /// </summary>
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(-4)]
-        [return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalType="System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, Cus" +
-            "tomMarshalers, Version=4.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a")]
+        [return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalType="System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, CustomMarshalers, Version=4.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a")]
         new IEnumerator GetEnumerator();
 
         /// <summary>
@@ -469,14 +451,12 @@ namespace QUAREVIA {
     /// </summary>
     [ComImport()]
     [Guid("EF7337EB-BFE0-482B-AA22-D7B691E01564")]
-    [TypeLibType(((short)(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable)))]
+    [TypeLibType(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable)]
     public interface ICQGQFormulaDefinitions : IEnumerable {
 
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(-4)]
-        [return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalType="System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, C" +
-            "ustomMarshalers, Version=4.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3" +
-            "a")]
+        [return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalType="System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, CustomMarshalers, Version=4.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a")]
         new IEnumerator GetEnumerator();
 
         /// <summary>
@@ -495,11 +475,11 @@ namespace QUAREVIA {
     [ComImport()]
     [Guid("A40716A6-5F5D-4BEC-96ED-F72D2F77FB46")]
     [DefaultMember("Price")]
-    [TypeLibType(((short)(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable)))]
+    [TypeLibType(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable)]
     public interface ICQGQuote {
 
         /// <summary>
-        /// Placeholder that keeps vtable slot 9.
+        /// Placeholder that keeps the slot of DispId 9.
         /// </summary>
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(9)]
@@ -520,14 +500,12 @@ namespace QUAREVIA {
     /// </summary>
     [ComImport()]
     [Guid("7E1318D2-DA8E-4106-8158-AE3829FB36E6")]
-    [TypeLibType(((short)(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable)))]
+    [TypeLibType(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable)]
     public interface ICQGQuotes : IEnumerable {
 
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(-4)]
-        [return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalType="System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, C" +
-            "ustomMarshalers, Version=4.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3" +
-            "a")]
+        [return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalType="System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, CustomMarshalers, Version=4.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a")]
         new IEnumerator GetEnumerator();
     }
     
@@ -536,14 +514,12 @@ namespace QUAREVIA {
     /// </summary>
     [ComImport()]
     [Guid("906D1142-96BF-438C-B961-D04633B6B8D0")]
-    [TypeLibType(((short)(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable)))]
+    [TypeLibType(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable)]
     public interface ICQGRangeBars : IEnumerable {
 
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(-4)]
-        [return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalType="System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, C" +
-            "ustomMarshalers, Version=4.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3" +
-            "a")]
+        [return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalType="System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, CustomMarshalers, Version=4.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a")]
         new IEnumerator GetEnumerator();
 
         /// <summary>
