@@ -20,7 +20,7 @@ Public Class dlgProfileManager
     ''' </summary>
     Private m_HasChanges As Boolean = False
 
-    Private Sub dlgProfielManager_FormClosing(ByVal sender As Object, _
+    Private Sub dlgProfileManager_FormClosing(ByVal sender As Object, _
                                              ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Try
             ' Cancel and Escape give DialogResult.No, so nothing is written back. The OK button
@@ -36,8 +36,8 @@ Public Class dlgProfileManager
             End If
             ' The mode is kept as the combo index in the "AOMode" app setting rather than in the
             ' properties. That setting is written here, before any save decision.
-            Dim cmbMode As Integer = modAlgorithmicOrderHelper.GetAoModeSetting
-            If cmbIcebergMode.SelectedIndex <> cmbMode Then
+            Dim savedMode As Integer = modAlgorithmicOrderHelper.GetAoModeSetting
+            If cmbIcebergMode.SelectedIndex <> savedMode Then
                 modAlgorithmicOrderHelper.UpdateAppSettings(CONFIG_AO_MODE, CStr(cmbIcebergMode.SelectedIndex))
                 m_HasChanges = True
             End If
@@ -45,82 +45,82 @@ Public Class dlgProfileManager
             ' The property slots are fixed: 0 max quantity, 1 iceberg size, 2 min size, 3 max
             ' size, 4 market distance, 5 release time, 6 payup time, 7 payup distance, 8
             ' percentage, 9 fixed price, 10 respect price changes.
-            Dim curAoPropery = m_CustomProperties.AlgoOrderProperty(0)
-            If nudIcebergMaxQuantity.Value <> CInt(curAoPropery.DefValue) Then
-                curAoPropery.DefValue = CStr(nudIcebergMaxQuantity.Value)
+            Dim curAoProperty = m_CustomProperties.AlgoOrderProperty(0)
+            If nudIcebergMaxQuantity.Value <> CInt(curAoProperty.DefValue) Then
+                curAoProperty.DefValue = CStr(nudIcebergMaxQuantity.Value)
                 m_HasChanges = True
             End If
             ' A disabled group leaves its stored values as they were. The enabled state comes from
             ' the mode currently selected.
             If pnlSmartIceberg.Enabled Then
                 Dim smartIcebergQty As String = modAlgorithmicOrderHelper.GetContractsCountString(CUInt(nudIcebergSize.Value), cbPercent_Size.Checked)
-                curAoPropery = m_CustomProperties.AlgoOrderProperty(1)
+                curAoProperty = m_CustomProperties.AlgoOrderProperty(1)
                 ' This compares strings, so the stored text has to match what
                 ' GetContractsCountString produces, or the value counts as changed.
-                If curAoPropery.DefValue <> smartIcebergQty Then
-                    curAoPropery.DefValue = smartIcebergQty
+                If curAoProperty.DefValue <> smartIcebergQty Then
+                    curAoProperty.DefValue = smartIcebergQty
                     m_HasChanges = True
                 End If
             End If
             If pnlRandomIceberg.Enabled Then
                 Dim randomIcebergMinQty As String = _
                            modAlgorithmicOrderHelper.GetContractsCountString(CUInt(nudIcebergMinSize.Value), cbPercent_MinSize.Checked)
-                curAoPropery = m_CustomProperties.AlgoOrderProperty(2)
-                If curAoPropery.DefValue <> randomIcebergMinQty Then
-                    curAoPropery.DefValue = randomIcebergMinQty
+                curAoProperty = m_CustomProperties.AlgoOrderProperty(2)
+                If curAoProperty.DefValue <> randomIcebergMinQty Then
+                    curAoProperty.DefValue = randomIcebergMinQty
                     m_HasChanges = True
                 End If
 
 
-                curAoPropery = m_CustomProperties.AlgoOrderProperty(3)
+                curAoProperty = m_CustomProperties.AlgoOrderProperty(3)
                 Dim randomIcebergMaxQty As String = _
                            modAlgorithmicOrderHelper.GetContractsCountString(CUInt(nudIcebergMaxSize.Value), cbPercent_MaxSize.Checked)
-                If curAoPropery.DefValue <> randomIcebergMaxQty Then
-                    curAoPropery.DefValue = randomIcebergMaxQty
+                If curAoProperty.DefValue <> randomIcebergMaxQty Then
+                    curAoProperty.DefValue = randomIcebergMaxQty
                     m_HasChanges = True
                 End If
             End If
 
             If pnlSmartRandomIceberg.Enabled Then
-                curAoPropery = m_CustomProperties.AlgoOrderProperty(4)
-                If (nudDistanceFromMarket.Value <> CDbl(curAoPropery.DefValue)) Then
-                    curAoPropery.DefValue = CStr(nudDistanceFromMarket.Value)
+                curAoProperty = m_CustomProperties.AlgoOrderProperty(4)
+                If (nudDistanceFromMarket.Value <> CDbl(curAoProperty.DefValue)) Then
+                    curAoProperty.DefValue = CStr(nudDistanceFromMarket.Value)
                     m_HasChanges = True
                 End If
-                curAoPropery = m_CustomProperties.AlgoOrderProperty(5)
-                If (nudReleaseTime.Value <> CDbl(curAoPropery.DefValue)) Then
-                    curAoPropery.DefValue = CStr(nudReleaseTime.Value)
+                curAoProperty = m_CustomProperties.AlgoOrderProperty(5)
+                If (nudReleaseTime.Value <> CDbl(curAoProperty.DefValue)) Then
+                    curAoProperty.DefValue = CStr(nudReleaseTime.Value)
                     m_HasChanges = True
                 End If
-                curAoPropery = m_CustomProperties.AlgoOrderProperty(6)
-                If (nudPayupTime.Value <> CDbl(curAoPropery.DefValue)) Then
-                    curAoPropery.DefValue = CStr(nudPayupTime.Value)
+                curAoProperty = m_CustomProperties.AlgoOrderProperty(6)
+                If (nudPayupTime.Value <> CDbl(curAoProperty.DefValue)) Then
+                    curAoProperty.DefValue = CStr(nudPayupTime.Value)
                     m_HasChanges = True
                 End If
-                curAoPropery = m_CustomProperties.AlgoOrderProperty(7)
-                If (nudPayupDistance.Value <> CDbl(curAoPropery.DefValue)) Then
-                    curAoPropery.DefValue = CStr(nudPayupDistance.Value)
+                curAoProperty = m_CustomProperties.AlgoOrderProperty(7)
+                If (nudPayupDistance.Value <> CDbl(curAoProperty.DefValue)) Then
+                    curAoProperty.DefValue = CStr(nudPayupDistance.Value)
                     m_HasChanges = True
                 End If
-                curAoPropery = m_CustomProperties.AlgoOrderProperty(8)
-                If (nudPercentage.Value <> CDbl(curAoPropery.DefValue)) Then
-                    curAoPropery.DefValue = CStr(nudPercentage.Value)
+                curAoProperty = m_CustomProperties.AlgoOrderProperty(8)
+                If (nudPercentage.Value <> CDbl(curAoProperty.DefValue)) Then
+                    curAoProperty.DefValue = CStr(nudPercentage.Value)
                     m_HasChanges = True
                 End If
             End If
 
             If cbUseFixedPrice.Enabled Then
-                curAoPropery = m_CustomProperties.AlgoOrderProperty(9)
-                If cbUseFixedPrice.Checked <> CBool(curAoPropery.DefValue) Then
-                    curAoPropery.DefValue = CStr(cbUseFixedPrice.Checked)
+                curAoProperty = m_CustomProperties.AlgoOrderProperty(9)
+                If cbUseFixedPrice.Checked <> CBool(curAoProperty.DefValue) Then
+                    curAoProperty.DefValue = CStr(cbUseFixedPrice.Checked)
                     m_HasChanges = True
                 End If
             End If
 
             If (cbRespectPriceChanges.Enabled) Then
-                curAoPropery = m_CustomProperties.AlgoOrderProperty(10)
-                If cbRespectPriceChanges.Checked <> CBool(curAoPropery.DefValue) Then
-                    curAoPropery.DefValue = CStr(cbRespectPriceChanges.Checked)
+                curAoProperty = m_CustomProperties.AlgoOrderProperty(10)
+                If cbRespectPriceChanges.Checked <> CBool(curAoProperty.DefValue) Then
+                    curAoProperty.DefValue = CStr(cbRespectPriceChanges.Checked)
                     m_HasChanges = True
                 End If
             End If
@@ -222,7 +222,7 @@ Public Class dlgProfileManager
             End With
 
 
-            Dim curAoPropery As AlgorithmicOrderProperty
+            Dim curAoProperty As AlgorithmicOrderProperty
             With Me.cmbIcebergMode
                 .Items.Clear()
                 For Each strIceberg As String In System.Enum.GetNames(GetType(ICBG_AlgorithmicOrder.eIcebergType))
@@ -232,53 +232,53 @@ Public Class dlgProfileManager
                 ' Enabled checks below depend on this happening first.
                 .SelectedIndex = modAlgorithmicOrderHelper.GetAoModeSetting()
             End With
-            curAoPropery = m_CustomProperties.AlgoOrderProperty(0)
-            nudIcebergMaxQuantity.Value = CInt(curAoPropery.DefValue)
+            curAoProperty = m_CustomProperties.AlgoOrderProperty(0)
+            nudIcebergMaxQuantity.Value = CInt(curAoProperty.DefValue)
 
             If pnlSmartIceberg.Enabled Then
-                curAoPropery = m_CustomProperties.AlgoOrderProperty(1)
-                Dim curContractsCount As New modAlgorithmicOrderHelper.AlgorithmicOrderContractsCount(curAoPropery.DefValue)
+                curAoProperty = m_CustomProperties.AlgoOrderProperty(1)
+                Dim curContractsCount As New modAlgorithmicOrderHelper.AlgorithmicOrderContractsCount(curAoProperty.DefValue)
                 ' The value is set while the contracts range still applies. Checking the percent
                 ' box afterwards clamps anything above 100.
                 nudIcebergSize.Value = CDec(curContractsCount.Value)
                 cbPercent_Size.Checked = (eAlgorithmicOrderContractsCountType.aocctPercent = curContractsCount.Type)
             End If
             If pnlRandomIceberg.Enabled Then
-                curAoPropery = m_CustomProperties.AlgoOrderProperty(2)
-                Dim curContractsCount As New modAlgorithmicOrderHelper.AlgorithmicOrderContractsCount(curAoPropery.DefValue)
+                curAoProperty = m_CustomProperties.AlgoOrderProperty(2)
+                Dim curContractsCount As New modAlgorithmicOrderHelper.AlgorithmicOrderContractsCount(curAoProperty.DefValue)
                 ' Min is loaded before max because it raises the max control's minimum. A stored
                 ' max below the stored min then throws, and the remaining fields keep their
                 ' designer defaults.
                 nudIcebergMinSize.Value = CDec(curContractsCount.Value)
                 cbPercent_MinSize.Checked = (eAlgorithmicOrderContractsCountType.aocctPercent = curContractsCount.Type)
 
-                curAoPropery = m_CustomProperties.AlgoOrderProperty(3)
-                curContractsCount = New modAlgorithmicOrderHelper.AlgorithmicOrderContractsCount(curAoPropery.DefValue)
+                curAoProperty = m_CustomProperties.AlgoOrderProperty(3)
+                curContractsCount = New modAlgorithmicOrderHelper.AlgorithmicOrderContractsCount(curAoProperty.DefValue)
                 nudIcebergMaxSize.Value = CDec(curContractsCount.Value)
                 cbPercent_MaxSize.Checked = (eAlgorithmicOrderContractsCountType.aocctPercent = curContractsCount.Type)
             End If
 
             If pnlSmartRandomIceberg.Enabled Then
-                curAoPropery = m_CustomProperties.AlgoOrderProperty(4)
-                nudDistanceFromMarket.Value = CDec(curAoPropery.DefValue)
-                curAoPropery = m_CustomProperties.AlgoOrderProperty(5)
-                nudReleaseTime.Value = CDec(curAoPropery.DefValue)
-                curAoPropery = m_CustomProperties.AlgoOrderProperty(6)
-                nudPayupTime.Value = CDec(curAoPropery.DefValue)
-                curAoPropery = m_CustomProperties.AlgoOrderProperty(7)
-                nudPayupDistance.Value = CDec(curAoPropery.DefValue)
-                curAoPropery = m_CustomProperties.AlgoOrderProperty(8)
-                nudPercentage.Value = CDec(curAoPropery.DefValue)
+                curAoProperty = m_CustomProperties.AlgoOrderProperty(4)
+                nudDistanceFromMarket.Value = CDec(curAoProperty.DefValue)
+                curAoProperty = m_CustomProperties.AlgoOrderProperty(5)
+                nudReleaseTime.Value = CDec(curAoProperty.DefValue)
+                curAoProperty = m_CustomProperties.AlgoOrderProperty(6)
+                nudPayupTime.Value = CDec(curAoProperty.DefValue)
+                curAoProperty = m_CustomProperties.AlgoOrderProperty(7)
+                nudPayupDistance.Value = CDec(curAoProperty.DefValue)
+                curAoProperty = m_CustomProperties.AlgoOrderProperty(8)
+                nudPercentage.Value = CDec(curAoProperty.DefValue)
             End If
 
             If cbUseFixedPrice.Enabled Then
-                curAoPropery = m_CustomProperties.AlgoOrderProperty(9)
-                cbUseFixedPrice.Checked = CBool(curAoPropery.DefValue)
+                curAoProperty = m_CustomProperties.AlgoOrderProperty(9)
+                cbUseFixedPrice.Checked = CBool(curAoProperty.DefValue)
             End If
 
             If cbRespectPriceChanges.Enabled Then
-                curAoPropery = m_CustomProperties.AlgoOrderProperty(10)
-                cbRespectPriceChanges.Checked = CBool(curAoPropery.DefValue)
+                curAoProperty = m_CustomProperties.AlgoOrderProperty(10)
+                cbRespectPriceChanges.Checked = CBool(curAoProperty.DefValue)
             End If
         Catch ex As Exception
             frmMain.ProcessMessage(ex.Message, eLogLevel.llError, eMessageAccessibilityLevel.malAll, 100)

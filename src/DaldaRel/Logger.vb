@@ -182,11 +182,11 @@ Public NotInheritable Class Logger
             builder.AppendFormat(LOG_OLD_FILE_NAME_FORMAT, m_Name + "*", ASTERIX_CHAR, LOG_FILE_EXTENSION)
 
             For Each fileName As String In Directory.GetFiles(m_FolderPath, builder.ToString())
-                Dim foundedStr As String = fileName.Substring(fileName.LastIndexOf(OPEN_BRACKET) + 1, fileName.LastIndexOf(CLOSE_BRACKET) - fileName.LastIndexOf(OPEN_BRACKET) - 1)
+                Dim counterText As String = fileName.Substring(fileName.LastIndexOf(OPEN_BRACKET) + 1, fileName.LastIndexOf(CLOSE_BRACKET) - fileName.LastIndexOf(OPEN_BRACKET) - 1)
                 Dim counter As Integer = Integer.MinValue
                 ' Keeps the newest m_MaxCount rotated files. Example: with counter 7 and max 5,
                 ' indexes 2 and below are deleted.
-                If Integer.TryParse(foundedStr, counter) AndAlso counter <= m_Counter - m_MaxCount Then
+                If Integer.TryParse(counterText, counter) AndAlso counter <= m_Counter - m_MaxCount Then
                     File.Delete(fileName)
                 End If
             Next
@@ -228,15 +228,15 @@ Public NotInheritable Class Logger
 
     Private Function getQUAREVIARegistryKeyAsString(folderName As String, keyName As String, Optional defaultValue As Object = Nothing) As String
 
-        Dim path As String = REGISTRY_PATH_HKLM_SOFTWARE
+        Dim registryPath As String = REGISTRY_PATH_HKLM_SOFTWARE
         If Environment.Is64BitOperatingSystem Then
             ' On 64-bit Windows the 32-bit registry view is read through WOW6432Node.
-            path = path + REGISTRY_PATH_PART_64X
+            registryPath = registryPath + REGISTRY_PATH_PART_64X
         End If
-        path = path + REGISTRY_PATH_PART_QUAREVIA + folderName
+        registryPath = registryPath + REGISTRY_PATH_PART_QUAREVIA + folderName
 
         ' ToString throws when the value is missing and the default is Nothing. getLogFolderPath
         ' catches this and falls back.
-        Return Microsoft.Win32.Registry.GetValue(path, keyName, defaultValue).ToString()
+        Return Microsoft.Win32.Registry.GetValue(registryPath, keyName, defaultValue).ToString()
     End Function
 End Class

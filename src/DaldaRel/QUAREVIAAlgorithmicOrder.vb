@@ -196,17 +196,17 @@ Public MustInherit Class QUAREVIAAlgorithmicOrder
     ''' reported values overwrite it.
     ''' </summary>
     Protected Overridable Sub UpdateParameters(quarevia_order As QUAREVIA.QUAREVIAOrder)
-        Dim limitPrice = quarevia_order.Properties(QUAREVIA.eOrderProperty.opLimitPrice)
-        If limitPrice IsNot Nothing Then
-            Me.m_AlgoOrderCurrentLimitOrStopLimitPrice = New Double?(CType(limitPrice.Value, Double))
+        Dim limitPriceProperty = quarevia_order.Properties(QUAREVIA.eOrderProperty.opLimitPrice)
+        If limitPriceProperty IsNot Nothing Then
+            Me.m_AlgoOrderCurrentLimitOrStopLimitPrice = New Double?(CType(limitPriceProperty.Value, Double))
         End If
-        Dim stopPrice = quarevia_order.Properties(QUAREVIA.eOrderProperty.opStopPrice)
-        If stopPrice IsNot Nothing Then
-            Me.m_AlgoOrderCurrentStopPrice = New Double?(CType(stopPrice.Value, Double))
+        Dim stopPriceProperty = quarevia_order.Properties(QUAREVIA.eOrderProperty.opStopPrice)
+        If stopPriceProperty IsNot Nothing Then
+            Me.m_AlgoOrderCurrentStopPrice = New Double?(CType(stopPriceProperty.Value, Double))
         End If
-        Dim qty = quarevia_order.Properties(QUAREVIA.eOrderProperty.opQuantity)
-        If qty IsNot Nothing Then
-            Me.m_AlgoOrderCurrentQuantity = CType(qty.Value, Integer)
+        Dim quantityProperty = quarevia_order.Properties(QUAREVIA.eOrderProperty.opQuantity)
+        If quantityProperty IsNot Nothing Then
+            Me.m_AlgoOrderCurrentQuantity = CType(quantityProperty.Value, Integer)
         End If
     End Sub
 
@@ -525,14 +525,14 @@ Public MustInherit Class QUAREVIAAlgorithmicOrder
             Return N_A
         End If
 
-        Dim num As Double = Me.m_AlgoOrderCurrentStopPrice.Value
-        Dim type = Me.GetInitialOrderType()
+        Dim stopPrice As Double = Me.m_AlgoOrderCurrentStopPrice.Value
+        Dim orderType = Me.GetInitialOrderType()
         ' Only stop and stop-limit orders show a stop price.
-        If (type <> QUAREVIA.eOrderType.otStop AndAlso type <> QUAREVIA.eOrderType.otStopLimit) Then
+        If (orderType <> QUAREVIA.eOrderType.otStop AndAlso orderType <> QUAREVIA.eOrderType.otStopLimit) Then
             Return N_A
         End If
         ' Formatting is left to the instrument so the price appears in its own display format.
-        Return quareviaInstrument.ToDisplayPrice(CDbl(num))
+        Return quareviaInstrument.ToDisplayPrice(stopPrice)
     End Function
 
     Public Overridable Function GetLimitDisplayPrice() As String
@@ -542,13 +542,13 @@ Public MustInherit Class QUAREVIAAlgorithmicOrder
         If quareviaInstrument Is Nothing OrElse Not Me.m_AlgoOrderCurrentLimitOrStopLimitPrice.HasValue Then
             Return N_A
         End If
-        Dim num As Double = Me.m_AlgoOrderCurrentLimitOrStopLimitPrice.Value
-        Dim type = Me.GetInitialOrderType()
+        Dim limitPrice As Double = Me.m_AlgoOrderCurrentLimitOrStopLimitPrice.Value
+        Dim orderType = Me.GetInitialOrderType()
         ' Only limit and stop-limit orders show a limit price.
-        If type <> QUAREVIA.eOrderType.otLimit AndAlso type <> QUAREVIA.eOrderType.otStopLimit Then
+        If orderType <> QUAREVIA.eOrderType.otLimit AndAlso orderType <> QUAREVIA.eOrderType.otStopLimit Then
             Return N_A
         End If
-        Return quareviaInstrument.ToDisplayPrice(CDbl(num))
+        Return quareviaInstrument.ToDisplayPrice(limitPrice)
     End Function
 
     Protected Friend ReadOnly Property ShowInMonitorProperties As Dictionary(Of String, String)

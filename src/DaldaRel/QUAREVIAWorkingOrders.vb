@@ -297,12 +297,12 @@ Public MustInherit Class QUAREVIAWorkingOrders
             If (ue_prefix.Substring(0, co_length) <> ALGO_ORDER_UENAME_PREFIX OrElse _
                 ue_prefix.Substring(co_length, prefix_length) <> m_AO_UENamePrefix) Then Return
 
-            Dim modeIndexLength As Integer = 4, algoOrderIDLength As Integer = 4
+            Dim childNumberLength As Integer = 4, algoOrderIDLength As Integer = 4
 
             ' The part before the first "-" is read as "CO", then the UE name prefix, with the
             ' last 8 characters holding a 4-character algo order ID followed by 4 more
             ' characters. For example, "COAB00120001" gives Substring(12 - 8, 4) = "0012".
-            Dim algo_order As QUAREVIAAlgorithmicOrder = Me.Item(ue_prefix.Substring(ue_prefix.Length - (modeIndexLength + algoOrderIDLength), algoOrderIDLength))
+            Dim algo_order As QUAREVIAAlgorithmicOrder = Me.Item(ue_prefix.Substring(ue_prefix.Length - (childNumberLength + algoOrderIDLength), algoOrderIDLength))
 
             ' A prefix such as "AB" also matches orders whose prefix is "AB2", because only
             ' the leading characters are compared. So only the 8 digits may follow the prefix,
@@ -726,12 +726,12 @@ Public MustInherit Class QUAREVIAWorkingOrders
             Dim config_choice As New dlgSelectConfigInstance
 
             If (DialogResult.OK = config_choice.ShowDialog()) Then
-                Dim t As String = Nothing
+                Dim instance_name As String = Nothing
 
                 ' Choosing "default" passes Nothing as the instance name.
-                If (config_choice.cmbInstances.Text <> DEF_PROFILE_NAME) Then t = config_choice.cmbInstances.Text
+                If (config_choice.cmbInstances.Text <> DEF_PROFILE_NAME) Then instance_name = config_choice.cmbInstances.Text
 
-                xml_filename = GetXMLFileName(m_AO_ProductName, t)
+                xml_filename = GetXMLFileName(m_AO_ProductName, instance_name)
             End If
         ElseIf (files_found.Length = 1) Then
             xml_filename = IO.Path.Combine(GetAlgoOrderFolderPath, CUSTOM_PROPERTIES_FILE_NAME, files_found(0).Name)
@@ -788,17 +788,17 @@ Public MustInherit Class QUAREVIAWorkingOrders
         Try
             Randomize()
 
-            Dim guid As String = Nothing
+            Dim hexDigits As String = Nothing
 
             For i As Byte = 0 To 31
                 ' Rnd() * 15 lies in [0, 15), and Hex rounds it to a single digit from 0 to F,
                 ' so the loop builds 32 hex digits. New Guid accepts these and "B" formats
                 ' them in braces.
                 Dim hexNumber As String = Hex(Rnd() * 15)
-                guid &= hexNumber.ToUpper
+                hexDigits &= hexNumber.ToUpper
             Next
 
-            Return New Guid(guid).ToString(AO_GUID_FORMAT).ToUpper
+            Return New Guid(hexDigits).ToString(AO_GUID_FORMAT).ToUpper
         Catch
         End Try
 
@@ -839,8 +839,8 @@ Public MustInherit Class QUAREVIAWorkingOrders
         If (String.IsNullOrWhiteSpace(m_AO_GUID)) Then
             m_AO_GUID = GenerateGUID()
 
-            Using fs As New IO.StreamWriter(fileName, True)
-                fs.WriteLine( _
+            Using writer As New IO.StreamWriter(fileName, True)
+                writer.WriteLine( _
                     String.Format("{0} {1}", keyString, m_AO_GUID))
             End Using
         End If

@@ -1,20 +1,20 @@
 Public Class dlgConfirmClose
     Friend m_AOShortName As String
-    Friend m_AOLongName As String
+    Friend m_ProductName As String
 
 
-    Public Sub New(ByVal aoShortName As String, ByVal aoLongName As String)
+    Public Sub New(ByVal aoShortName As String, ByVal productName As String)
         Me.InitializeComponent()
 
         m_AOShortName = aoShortName
-        m_AOLongName = aoLongName
+        m_ProductName = productName
     End Sub
 
     Private Sub dlgConfirmClose_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
-            ' Relies on the designer title "Close " ending in a space, giving "Close <long
+            ' Relies on the designer title "Close " ending in a space, giving "Close <product
             ' name>?".
-            Me.Text = Me.Text + m_AOLongName + "?"
+            Me.Text = Me.Text + m_ProductName + "?"
             pbQuestion.Image = System.Drawing.SystemIcons.Question.ToBitmap
             lblMessage.Text = String.Format("All active {0} algorithms will stop.{1}Are you sure you want to exit?", m_AOShortName, vbCrLf)
         Catch

@@ -29,11 +29,11 @@ Public Class frmConfigurationManager
 
     '********************************************************************************
 
-    Public Sub New(ByRef curConfigurationStrings As ConfigurationParameters)
+    Public Sub New(ByRef curConfigurationParameters As ConfigurationParameters)
         InitializeComponent()
         ' The form writes edits straight into this instance, so the caller sees them without a
         ' copy back.
-        m_ConfigurationParameters = curConfigurationStrings
+        m_ConfigurationParameters = curConfigurationParameters
     End Sub
 
     '********************************************************************************

@@ -26,7 +26,7 @@ Partial Class frmMonitor
         Me.cmsOrders = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.tsmiCancelOrder = New System.Windows.Forms.ToolStripMenuItem()
         Me.tsmiCancelAllOrders = New System.Windows.Forms.ToolStripMenuItem()
-        Me.btnCancelSelectedOrders = New System.Windows.Forms.Button()
+        Me.btnCancelCheckedOrders = New System.Windows.Forms.Button()
         Me.lsvOrders = New System.Windows.Forms.ListView()
         Me.chAlgoOrderID = CType(New System.Windows.Forms.ColumnHeader(), System.Windows.Forms.ColumnHeader)
         Me.chStatus = CType(New System.Windows.Forms.ColumnHeader(), System.Windows.Forms.ColumnHeader)
@@ -65,16 +65,16 @@ Partial Class frmMonitor
         Me.tsmiCancelAllOrders.Size = New System.Drawing.Size(221, 22)
         Me.tsmiCancelAllOrders.Text = "Cancel &All Orders"
         '
-        'btnCancelSelectedOrders
+        'btnCancelCheckedOrders
         '
-        Me.btnCancelSelectedOrders.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.btnCancelSelectedOrders.Enabled = False
-        Me.btnCancelSelectedOrders.Location = New System.Drawing.Point(702, 340)
-        Me.btnCancelSelectedOrders.Name = "btnCancelSelectedOrders"
-        Me.btnCancelSelectedOrders.Size = New System.Drawing.Size(135, 23)
-        Me.btnCancelSelectedOrders.TabIndex = 3
-        Me.btnCancelSelectedOrders.Text = "Cancel Checked Orders"
-        Me.btnCancelSelectedOrders.UseVisualStyleBackColor = True
+        Me.btnCancelCheckedOrders.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.btnCancelCheckedOrders.Enabled = False
+        Me.btnCancelCheckedOrders.Location = New System.Drawing.Point(702, 340)
+        Me.btnCancelCheckedOrders.Name = "btnCancelCheckedOrders"
+        Me.btnCancelCheckedOrders.Size = New System.Drawing.Size(135, 23)
+        Me.btnCancelCheckedOrders.TabIndex = 3
+        Me.btnCancelCheckedOrders.Text = "Cancel Checked Orders"
+        Me.btnCancelCheckedOrders.UseVisualStyleBackColor = True
         '
         'lsvOrders
         '
@@ -176,7 +176,7 @@ Partial Class frmMonitor
         Me.ClientSize = New System.Drawing.Size(990, 370)
         Me.Controls.Add(Me.lsvOrders)
         Me.Controls.Add(Me.btnCancelAllOrders)
-        Me.Controls.Add(Me.btnCancelSelectedOrders)
+        Me.Controls.Add(Me.btnCancelCheckedOrders)
         Me.Icon = My.Resources.Resources.Algo_Order_Icon
         Me.Name = "frmMonitor"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
@@ -187,7 +187,7 @@ Partial Class frmMonitor
     End Sub
     Friend WithEvents cmsOrders As System.Windows.Forms.ContextMenuStrip
     Friend WithEvents tsmiCancelOrder As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents btnCancelSelectedOrders As System.Windows.Forms.Button
+    Friend WithEvents btnCancelCheckedOrders As System.Windows.Forms.Button
     Friend WithEvents lsvOrders As System.Windows.Forms.ListView
     Friend WithEvents chFCMAccountID As System.Windows.Forms.ColumnHeader
     Friend WithEvents chInstrumentName As System.Windows.Forms.ColumnHeader

@@ -27,21 +27,21 @@ Partial Public Class frmMonitor
         olcType
         olcLimitPrice
         olcStopPrice
-        olcTotalQunatity
+        olcTotalQuantity
         olcFilledQuantity
     End Enum
 #End Region
 
 #Region "Subs and Functions"
-    Private Function GetOrdersListViewItem(ByVal curName As String, Optional ByVal createIfNotExists As Boolean = False) As ListViewItem
+    Private Function GetOrdersListViewItem(ByVal algoOrderID As String, Optional ByVal createIfNotExists As Boolean = False) As ListViewItem
         Try
-            If String.IsNullOrWhiteSpace(curName) Then
+            If String.IsNullOrWhiteSpace(algoOrderID) Then
                 Return Nothing
             End If
 
             ' Rows are keyed by Name, which holds the order ID, so this finds an order's row by
             ' its ID.
-            Dim foundItems() As ListViewItem = lsvOrders.Items.Find(curName, False)
+            Dim foundItems() As ListViewItem = lsvOrders.Items.Find(algoOrderID, False)
 
             If (foundItems IsNot Nothing) AndAlso (foundItems.Length > 0) Then
                 Return foundItems(0)
@@ -54,8 +54,8 @@ Partial Public Class frmMonitor
             Dim newItem As New ListViewItem
 
             With newItem
-                .Name = curName
-                .Text = curName
+                .Name = algoOrderID
+                .Text = algoOrderID
                 ' The enum has 11 names, and the first is the item text itself, which is already
                 ' SubItems(0). Padding to 11 plus the extra column count gives one subitem per
                 ' column. For example, 11 plus 3 extra properties gives 14 subitems, indices 0 to
@@ -79,7 +79,7 @@ Partial Public Class frmMonitor
     Private Sub ChangeControlsStatuses()
         btnCancelAllOrders.Enabled = (lsvOrders.Items.Count > 0)
         tsmiCancelAllOrders.Enabled = btnCancelAllOrders.Enabled
-        btnCancelSelectedOrders.Enabled = (lsvOrders.CheckedItems.Count > 0)
+        btnCancelCheckedOrders.Enabled = (lsvOrders.CheckedItems.Count > 0)
         ' The menu item follows the selection, while the button follows the checkboxes.
         tsmiCancelOrder.Enabled = (lsvOrders.SelectedItems.Count > 0)
     End Sub
@@ -162,7 +162,7 @@ Partial Public Class frmMonitor
             .SubItems(eOrdersListColumns.olcType).Text = curAlgoOrder.Parameters.Type.ToString.Substring(2)
             .SubItems(eOrdersListColumns.olcLimitPrice).Text = curAlgoOrder.GetLimitDisplayPrice
             .SubItems(eOrdersListColumns.olcStopPrice).Text = curAlgoOrder.GetStopDisplayPrice
-            .SubItems(eOrdersListColumns.olcTotalQunatity).Text = CStr(quantity)
+            .SubItems(eOrdersListColumns.olcTotalQuantity).Text = CStr(quantity)
             .SubItems(eOrdersListColumns.olcFilledQuantity).Text = CStr(curAlgoOrder.FilledQuantity)
 
             If (curAlgoOrder.ShowInMonitorProperties.Count > m_WorkingOrders.VisibleProperties.Count) Then
@@ -218,15 +218,15 @@ Partial Public Class frmMonitor
     End Sub
 
     Private Sub lsvOrders_ItemChecked(ByVal sender As Object, ByVal e As ItemCheckedEventArgs) Handles lsvOrders.ItemChecked
-        btnCancelSelectedOrders.Enabled = (lsvOrders.CheckedItems.Count > 0)
+        btnCancelCheckedOrders.Enabled = (lsvOrders.CheckedItems.Count > 0)
     End Sub
 
     Private Sub lsvOrders_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles lsvOrders.SelectedIndexChanged
         tsmiCancelOrder.Enabled = (lsvOrders.SelectedItems.Count > 0)
     End Sub
 
-    ' Cancels selected orders
-    Private Sub btnCancelSelectedOrders_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnCancelSelectedOrders.Click
+    ' Cancels checked orders
+    Private Sub btnCancelCheckedOrders_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnCancelCheckedOrders.Click
         For Each currentItem As ListViewItem In lsvOrders.CheckedItems
             m_WorkingOrders.Cancel(currentItem.Name)
             currentItem.Checked = False

@@ -152,9 +152,9 @@ Public Module modAlgorithmicOrderHelper
             Const options As RegexOptions = RegexOptions.Singleline Or _
                                             RegexOptions.IgnorePatternWhitespace Or _
                                             RegexOptions.IgnoreCase
-            Dim x As New Regex(pattern, options)
+            Dim regularExpression As New Regex(pattern, options)
 
-            Return x.IsMatch(Escape(input))
+            Return regularExpression.IsMatch(Escape(input))
         Catch
         End Try
 
@@ -365,8 +365,8 @@ Public Module modAlgorithmicOrderHelper
             .Schemas.Add(xsdSchm)
         End With
 
-        Using xmlMngr = New IO.StringReader(xmlString)
-            Using xmlReader = Xml.XmlReader.Create(xmlMngr, config)
+        Using stringReader = New IO.StringReader(xmlString)
+            Using xmlReader = Xml.XmlReader.Create(stringReader, config)
                 Dim serializer As New XmlSerializer(GetType(T))
                 ' Schema errors throw XmlSchemaValidationException instead of returning a
                 ' partial object.
@@ -470,8 +470,8 @@ Public Module modAlgorithmicOrderHelper
                 While (xmlReader.Read())
                 End While
             End Using
-        Catch xsx As XmlSchemaValidationException
-            errorMsg = xsx.Message
+        Catch ex As XmlSchemaValidationException
+            errorMsg = ex.Message
             Return False
         End Try
 

@@ -174,7 +174,7 @@ Public Class ProgramTests
                                Dim cell = Function(header As String) orders.Items(0).SubItems(orders.Columns.Cast(Of ColumnHeader).First(Function(c) c.Text = header).Index).Text
                                Assert.Equal({"10", "2"}, {cell("Total Quantity"), cell("Filled Quantity")})
                                orders.Items(0).Checked = True
-                               GetStrongTypedControlByName(Of Button)(monitor, "btnCancelSelectedOrders").PerformClick()
+                               GetStrongTypedControlByName(Of Button)(monitor, "btnCancelCheckedOrders").PerformClick()
                                Assert.Equal(0, orders.Items.Count)
                                monitor.Close()
                            End Sub)
