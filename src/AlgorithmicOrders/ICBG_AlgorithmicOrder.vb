@@ -244,7 +244,7 @@ Public Class ICBG_AlgorithmicOrder
         m_SliceLimitPrice = limitPrice
         m_SliceStopPrice = stopPrice
 
-        Dim quarevia_order As QUAREVIA.QUAREVIAOrder = DirectCast(Me.CEL, QUAREVIA.ICQGCEL).CreateOrderByInstrumentName( _
+        Dim quarevia_order As QUAREVIA.QUAREVIAOrder = Me.CEL.CreateOrderByInstrumentName( _
                 orderType, _
                 Me.Parameters.InstrumentName, _
                 GetAccountByGWID(Me.Parameters.GWAccountID), _

@@ -143,7 +143,7 @@ Public Class dlgProfileManager
             Return
         Catch ex As Exception
             ' Errors are only logged. The close is not cancelled.
-            frmMain.ProcessMessage(ex.Message, eLogLevel.llError, eMessageAccessibilityLevel.malAll, 100)
+            frmMain.ProcessMessage(ex.Message, eLogLevel.llError)
         End Try
     End Sub
 
@@ -160,7 +160,7 @@ Public Class dlgProfileManager
             cbUseFixedPrice.Enabled = (2 > cmbIcebergMode.SelectedIndex)
             cbRespectPriceChanges.Enabled = (2 > cmbIcebergMode.SelectedIndex)
         Catch ex As Exception
-            frmMain.ProcessMessage(ex.Message, eLogLevel.llError, eMessageAccessibilityLevel.malAll, 100)
+            frmMain.ProcessMessage(ex.Message, eLogLevel.llError)
         End Try
     End Sub
 
@@ -171,7 +171,7 @@ Public Class dlgProfileManager
             nudIcebergSize.Maximum = _
                 modAlgorithmicOrderHelper.TypedIIf(Of Decimal)(cbPercent_Size.Checked, MAX_SIZE_PERCENT, MAX_SIZE_CONTRACTS)
         Catch ex As Exception
-            frmMain.ProcessMessage(ex.Message, eLogLevel.llError, eMessageAccessibilityLevel.malAll, 100)
+            frmMain.ProcessMessage(ex.Message, eLogLevel.llError)
         End Try
     End Sub
 
@@ -180,7 +180,7 @@ Public Class dlgProfileManager
             nudIcebergMinSize.Maximum = _
                 modAlgorithmicOrderHelper.TypedIIf(Of Decimal)(cbPercent_MinSize.Checked, MAX_SIZE_PERCENT, MAX_SIZE_CONTRACTS)
         Catch ex As Exception
-            frmMain.ProcessMessage(ex.Message, eLogLevel.llError, eMessageAccessibilityLevel.malAll, 100)
+            frmMain.ProcessMessage(ex.Message, eLogLevel.llError)
         End Try
     End Sub
 
@@ -190,7 +190,7 @@ Public Class dlgProfileManager
             ' new minimum, so min 7 with max 5 gives max 7.
             nudIcebergMaxSize.Minimum = nudIcebergMinSize.Value
         Catch ex As Exception
-            frmMain.ProcessMessage(ex.Message, eLogLevel.llError, eMessageAccessibilityLevel.malAll, 100)
+            frmMain.ProcessMessage(ex.Message, eLogLevel.llError)
         End Try
     End Sub
 
@@ -199,7 +199,7 @@ Public Class dlgProfileManager
             nudIcebergMaxSize.Maximum = _
                 modAlgorithmicOrderHelper.TypedIIf(Of Decimal)(cbPercent_MaxSize.Checked, MAX_SIZE_PERCENT, MAX_SIZE_CONTRACTS)
         Catch ex As Exception
-            frmMain.ProcessMessage(ex.Message, eLogLevel.llError, eMessageAccessibilityLevel.malAll, 100)
+            frmMain.ProcessMessage(ex.Message, eLogLevel.llError)
         End Try
     End Sub
 
@@ -207,7 +207,7 @@ Public Class dlgProfileManager
         Try
             ' Without properties there is nothing to show, so the dialog closes at once.
             If (m_CustomProperties Is Nothing) Then
-                frmMain.ProcessMessage("There are no properties.", eLogLevel.llError, eMessageAccessibilityLevel.malAll, 100)
+                frmMain.ProcessMessage("There are no properties.", eLogLevel.llError)
                 Me.Close()
                 Exit Sub
             End If
@@ -281,7 +281,7 @@ Public Class dlgProfileManager
                 cbRespectPriceChanges.Checked = CBool(curAoProperty.DefValue)
             End If
         Catch ex As Exception
-            frmMain.ProcessMessage(ex.Message, eLogLevel.llError, eMessageAccessibilityLevel.malAll, 100)
+            frmMain.ProcessMessage(ex.Message, eLogLevel.llError)
         End Try
     End Sub
 

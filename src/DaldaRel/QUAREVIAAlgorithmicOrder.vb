@@ -81,12 +81,12 @@ Public MustInherit Class QUAREVIAAlgorithmicOrder
         ' order type both prices keep their earlier values.
         Select Case Me.Parameters.Type
             Case QUAREVIA.eOrderType.otLimit
-                m_AlgoOrderCurrentLimitOrStopLimitPrice = New Double?(Me.Parameters.Price)
+                m_AlgoOrderCurrentLimitOrStopLimitPrice = Me.Parameters.Price
             Case QUAREVIA.eOrderType.otStop
-                m_AlgoOrderCurrentStopPrice = New Double?(Me.Parameters.Price)
+                m_AlgoOrderCurrentStopPrice = Me.Parameters.Price
             Case QUAREVIA.eOrderType.otStopLimit
-                m_AlgoOrderCurrentLimitOrStopLimitPrice = New Double?(Me.Parameters.StopLimitPrice)
-                m_AlgoOrderCurrentStopPrice = New Double?(Me.Parameters.Price)
+                m_AlgoOrderCurrentLimitOrStopLimitPrice = Me.Parameters.StopLimitPrice
+                m_AlgoOrderCurrentStopPrice = Me.Parameters.Price
         End Select
         ' Quantity is always copied, whatever the order type.
         m_AlgoOrderCurrentQuantity = Me.Parameters.Quantity
@@ -109,8 +109,6 @@ Public MustInherit Class QUAREVIAAlgorithmicOrder
         If Not map.ContainsKey(quarevia_symbol) Then
             map.Add(quarevia_symbol, quarevia_instrument.FullName)
         End If
-        ' This clears only the local variable. The dictionary is kept.
-        map = Nothing
     End Sub
     ''' <summary>
     ''' Override this method to act when instrument changed.
@@ -163,7 +161,6 @@ Public MustInherit Class QUAREVIAAlgorithmicOrder
         If Not map.ContainsKey(quarevia_strategy_definition.RequestString) Then
             map.Add(quarevia_strategy_definition.RequestString, quarevia_strategy_definition.Id)
         End If
-        map = Nothing
     End Sub
 
     ''' <summary>
@@ -198,11 +195,11 @@ Public MustInherit Class QUAREVIAAlgorithmicOrder
     Protected Overridable Sub UpdateParameters(quarevia_order As QUAREVIA.QUAREVIAOrder)
         Dim limitPriceProperty = quarevia_order.Properties(QUAREVIA.eOrderProperty.opLimitPrice)
         If limitPriceProperty IsNot Nothing Then
-            Me.m_AlgoOrderCurrentLimitOrStopLimitPrice = New Double?(CType(limitPriceProperty.Value, Double))
+            Me.m_AlgoOrderCurrentLimitOrStopLimitPrice = CType(limitPriceProperty.Value, Double)
         End If
         Dim stopPriceProperty = quarevia_order.Properties(QUAREVIA.eOrderProperty.opStopPrice)
         If stopPriceProperty IsNot Nothing Then
-            Me.m_AlgoOrderCurrentStopPrice = New Double?(CType(stopPriceProperty.Value, Double))
+            Me.m_AlgoOrderCurrentStopPrice = CType(stopPriceProperty.Value, Double)
         End If
         Dim quantityProperty = quarevia_order.Properties(QUAREVIA.eOrderProperty.opQuantity)
         If quantityProperty IsNot Nothing Then

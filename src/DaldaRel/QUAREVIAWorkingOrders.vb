@@ -774,7 +774,7 @@ Public MustInherit Class QUAREVIAWorkingOrders
             If (m_CustomProperties IsNot Nothing AndAlso m_CustomProperties.DOMSubscribtion) Then .DefaultInstrumentSubscriptionLevel = eDataSubscriptionLevel.dsQuotesAndDOM
 
             ' Switch off mixed cancel mode for the execution reports.
-            CType(m_CEL.APIConfiguration, QUAREVIA.ICQGAPIConfig).PendingOrderActionEnabled = True
+            .PendingOrderActionEnabled = True
         End With
 
         m_CEL.Startup()
@@ -794,8 +794,7 @@ Public MustInherit Class QUAREVIAWorkingOrders
                 ' Rnd() * 15 lies in [0, 15), and Hex rounds it to a single digit from 0 to F,
                 ' so the loop builds 32 hex digits. New Guid accepts these and "B" formats
                 ' them in braces.
-                Dim hexNumber As String = Hex(Rnd() * 15)
-                hexDigits &= hexNumber.ToUpper
+                hexDigits &= Hex(Rnd() * 15)
             Next
 
             Return New Guid(hexDigits).ToString(AO_GUID_FORMAT).ToUpper
@@ -931,7 +930,7 @@ Public MustInherit Class QUAREVIAWorkingOrders
 
         If (Not String.IsNullOrWhiteSpace(instance)) Then instance = Space(1) & instance
 
-        DirectCast(m_CEL, QUAREVIA.ICQGCEL).RegisterAlgorithmicOrder( _
+        m_CEL.RegisterAlgorithmicOrder( _
             m_AO_GUID, _
             m_AOLongName & instance, _
             m_AOShortName & Trim(instance), _
@@ -1184,7 +1183,7 @@ Public MustInherit Class QUAREVIAWorkingOrders
                     ' The position is closed with a market order on the opposite side. Its UE
                     ' name is the UE name prefix, "Q", the algo order ID, then 1 in the order
                     ' number format.
-                    Dim liquidation_order As QUAREVIA.QUAREVIAOrder = DirectCast(m_CEL, QUAREVIA.ICQGCEL).CreateOrderByInstrumentName( _
+                    Dim liquidation_order As QUAREVIA.QUAREVIAOrder = m_CEL.CreateOrderByInstrumentName( _
                             QUAREVIA.eOrderType.otMarket, _
                             .Parameters.InstrumentName, _
                             .GetAccountByGWID(.Parameters.GWAccountID), _

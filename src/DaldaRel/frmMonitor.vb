@@ -1,6 +1,5 @@
 Imports QUAREVIA
 Imports System.ComponentModel
-Imports DaldaRel.modGlobals
 Imports DaldaRel.modConstantsAndEnums
 
 Partial Public Class frmMonitor

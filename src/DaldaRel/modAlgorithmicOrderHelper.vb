@@ -319,7 +319,6 @@ Public Module modAlgorithmicOrderHelper
                         ' with fewer than two attributes throws.
                         curAppSettings.Add(New System.Configuration.KeyValueConfigurationElement(node.Attributes(0).Value, node.Attributes(1).Value))
                     End If
-                    node = Nothing
                 Next
                 ' Only the first appSettings element is read.
                 Exit For
@@ -347,7 +346,6 @@ Public Module modAlgorithmicOrderHelper
                             Exit For
                         End If
                     End If
-                    node = Nothing
                 Next
                 Exit For
             End If
