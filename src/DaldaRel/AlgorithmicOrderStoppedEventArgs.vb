@@ -1,5 +1,5 @@
 ''' <summary>
-''' This event used to say Engine do uncorrected finishing. Engine can not handle this event.
+''' Raised by an algorithmic order that stops, so that the working orders remove it by its ID.
 ''' </summary>
 ''' <remarks></remarks>
 Public Class AlgorithmicOrderStoppedEventArgs

@@ -59,7 +59,7 @@ Public NotInheritable Class Logger
     End Sub
 
     ''' <summary>
-    ''' clear all log files, starts from m_Name
+    ''' Deletes this logger's rotated log files, the ones whose names start with m_Name.
     ''' </summary>
     Public Sub ClearLogs()
         Try

@@ -92,7 +92,7 @@ Public MustInherit Class QUAREVIAAlgorithmicOrder
         m_AlgoOrderCurrentQuantity = Me.Parameters.Quantity
     End Sub
     ''' <summary>
-    ''' Override this method to act when order params changed.
+    ''' Override this method to act when the order's properties are set.
     ''' </summary>
     ''' <remarks></remarks>
     Public Overridable Sub AlgorithmicOrderPropertiesDefined()
@@ -100,7 +100,8 @@ Public MustInherit Class QUAREVIAAlgorithmicOrder
     ''' <summary>
     ''' Override this method to act on new instrument subscription.
     ''' </summary>
-    ''' <param name="quareviaInstrument"></param>
+    ''' <param name="quarevia_symbol"></param>
+    ''' <param name="quarevia_instrument"></param>
     ''' <remarks></remarks>
     Public Overridable Sub InstrumentSubscribed(quarevia_symbol As String, quarevia_instrument As QUAREVIA.QUAREVIAInstrument)
         ' Records the full name so GetInstrumentByName can resolve the short symbol later. The
@@ -129,18 +130,19 @@ Public MustInherit Class QUAREVIAAlgorithmicOrder
     ''' Override this method to act when depth quotes changed.
     ''' </summary>
     ''' <param name="quarevia_instrument"></param>
-    ''' <param name="quarevia_quotes"></param>
+    ''' <param name="prev_asks"></param>
+    ''' <param name="prev_bids"></param>
     ''' <remarks></remarks>
     Public Overridable Sub InstrumentDOMChanged(quarevia_instrument As QUAREVIA.QUAREVIAInstrument, prev_asks As QUAREVIA.CQGDOMQuotes, prev_bids As QUAREVIA.CQGDOMQuotes)
     End Sub
     ''' <summary>
     ''' Override this method to act when order state changed from CEL side.
     ''' </summary>
-    ''' <param name="orderChange"></param>
-    ''' <param name="order"></param>
-    ''' <param name="props"></param>
-    ''' <param name="fill"></param>
-    ''' <param name="err"></param>
+    ''' <param name="change_type"></param>
+    ''' <param name="quarevia_order"></param>
+    ''' <param name="old_properties"></param>
+    ''' <param name="quarevia_fill"></param>
+    ''' <param name="quarevia_error"></param>
     ''' <remarks></remarks>
     Public Overridable Sub OrderChanged(change_type As QUAREVIA.eChangeType, quarevia_order As QUAREVIA.QUAREVIAOrder, old_properties As QUAREVIA.QUAREVIAOrderProperties, quarevia_fill As QUAREVIA.QUAREVIAFill, quarevia_error As QUAREVIA.QUAREVIAError)
         ' Only ctChanged events with an order refresh the current prices and quantity. Other
@@ -152,7 +154,7 @@ Public MustInherit Class QUAREVIAAlgorithmicOrder
     ''' <summary>
     ''' Override this method to act when Synthetic Strategy resolved.
     ''' </summary>
-    ''' <param name="strategy_definition"></param>
+    ''' <param name="quarevia_strategy_definition"></param>
     ''' <remarks></remarks>
     Public Overridable Sub StrategyDefinitionResolved(quarevia_strategy_definition As QUAREVIA.QUAREVIAStrategyDefinition)
         ' Keyed by the request string, the same expression passed to DefineStrategy, so

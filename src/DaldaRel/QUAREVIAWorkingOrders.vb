@@ -247,7 +247,7 @@ Public MustInherit Class QUAREVIAWorkingOrders
     ''' <summary>
     ''' InstrumentChanged message is handled to get price updates.
     ''' </summary>
-    ''' <remarks>instrument_properties parameter is provided only to be passed to QUAREVIAOrderEntry level</remarks>
+    ''' <remarks>quarevia_instrument_properties is not used.</remarks>
     Public Overridable Sub CEL_InstrumentChanged(ByVal quarevia_instrument As QUAREVIA.QUAREVIAInstrument, _
                                                  ByVal quarevia_quotes As QUAREVIA.QUAREVIAQuotes, _
                                                  ByVal quarevia_instrument_properties As QUAREVIA.QUAREVIAInstrumentProperties) Handles m_CEL.InstrumentChanged

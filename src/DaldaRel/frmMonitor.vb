@@ -151,8 +151,8 @@ Partial Public Class frmMonitor
         Dim quantity As Double = curAlgoOrder.GetQuantity
 
         With orderItem
-            ' This drops the first three characters of the enum name. A name of three characters
-            ' or fewer would make Substring throw.
+            ' This drops the first three characters of the enum name. A name of fewer than three
+            ' characters would make Substring throw.
             .SubItems(eOrdersListColumns.olcStatus).Text = curAlgoOrder.Status.ToString.Substring(3)
             .SubItems(eOrdersListColumns.olcFCMAccountID).Text = fcmID
             .SubItems(eOrdersListColumns.olcAccountName).Text = accountName

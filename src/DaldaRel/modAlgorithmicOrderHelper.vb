@@ -140,8 +140,8 @@ Public Module modAlgorithmicOrderHelper
     End Function
 
     Private Function Escape(ByVal input As String) As String
-        ' Spaces become NUL characters, so a value with a space fails the digit patterns and
-        ' any "%" test on it, e.g. "5 %" does not end with "%".
+        ' Spaces become NUL characters, so a value with a space fails the digit patterns, e.g.
+        ' "5 %" is no valid contract expression.
         Return input.Replace(Space(1), vbNullChar)
     End Function
 
